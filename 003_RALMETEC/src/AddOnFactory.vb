@@ -1,0 +1,54 @@
+Imports AddOnInterface
+Imports System.Reflection
+
+Public Class AddOnFactory
+    ' Singleton Pattern
+    Private Shared instance As AddOnFactory
+    Private Sub New()
+
+    End Sub
+    ''' <summary>
+    ''' Created on the first call. Every later call returns the same instance.
+    ''' </summary>
+    Public Shared Function getInstance() As AddOnFactory
+        If AddOnFactory.instance Is Nothing Then
+            AddOnFactory.instance = New AddOnFactory()
+        End If
+
+        Return AddOnFactory.instance
+    End Function
+
+    ' Reflection
+    Public Function getAddOn(path As String) As IAddOn
+        ' Assembly.LoadFile needs an absolute path. The result stays Nothing if no public type
+        ' implements an interface named IAddOn.
+        Dim a As IAddOn = Nothing
+
+        ' Alle Klassen eines Assemblies
+        Dim assembly As Assembly = System.Reflection.Assembly.LoadFile(path)
+        Dim types As Type() = assembly.GetExportedTypes()
+
+        For Each type__1 As Type In types
+            ' Suche alle Schnittstellen der Klasse
+            Dim interfaces As Type() = type__1.GetInterfaces()
+            ' Matched by name only, so an IAddOn from any namespace counts. The first matching
+            ' type wins.
+            For Each otType As Type In interfaces
+                ' Suche die Schnittstelle für Addon ....
+                If otType.Name = "IAddOn" Then
+                    ' Klasse von IAddOn ableiten und instanzieren ..
+                    a = DirectCast(assembly.CreateInstance(type__1.FullName), IAddOn)
+                    Exit For
+                End If
+            Next
+            If a IsNot Nothing Then
+                ' Suche abbrechen
+                Exit For
+            End If
+        Next
+
+        Return a
+    End Function
+
+
+End Class

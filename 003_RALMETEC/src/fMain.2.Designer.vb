@@ -1,0 +1,55 @@
+Partial Class fMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tpKommunikation As System.Windows.Forms.TabPage
+    Friend WithEvents tpScanner As System.Windows.Forms.TabPage
+    Friend WithEvents tpConfig As System.Windows.Forms.TabPage
+    Friend WithEvents KommuMenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsProfile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnProfileNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnProfileLoad As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnProfileSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnProfileSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsScanner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsCommunication As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnSParam As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnCRead As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnCSend As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnCDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnCAuto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnDSend As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnDPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnDEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnSTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnDImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHManual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHLicense As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHSupport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHDebug As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScannerMenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsScConf1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKParam As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsScConf2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKLoadFromSc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKLoadFromProfil As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProfilConfigMenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsPc1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileLoad As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsUser As ToolStripMenuItem
+    Friend WithEvents mnUShopLogin As ToolStripMenuItem
+    Friend WithEvents mnHProt As ToolStripMenuItem
+    Friend WithEvents tsScConf3 As ToolStripMenuItem
+End Class

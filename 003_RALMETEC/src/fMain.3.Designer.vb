@@ -1,0 +1,55 @@
+Partial Class fMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnKSend As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnKommBody As System.Windows.Forms.Panel
+    Friend WithEvents AnsichtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListViewScans As System.Windows.Forms.ListView
+    Friend WithEvents mnVVar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents mnProfileDel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PanelKommTop As System.Windows.Forms.Panel
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents tsView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVExtended As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents NotifyTimer As System.Windows.Forms.Timer
+    Friend WithEvents picGo As System.Windows.Forms.PictureBox
+    Friend WithEvents mnProfileExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnProfileImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnSDeviceManager As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnUAdminLogin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVMinimieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnKProfileDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnKProfileEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents sbProgress As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents miInsertVariable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCloseApp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsScConfBack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsScConfForeward As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsScConPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PanelScannBody As System.Windows.Forms.Panel
+    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents pollTimer As System.Windows.Forms.Timer
+    Friend WithEvents cmSystemTray As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsTrayMaximize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsTrayEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsTrayPoll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents PanelScannTop As System.Windows.Forms.Panel
+    Friend WithEvents PanelProfTop As System.Windows.Forms.Panel
+    Friend WithEvents mnProxy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListViewPoll As System.Windows.Forms.ListView
+    Friend WithEvents LL As combit.ListLabel23.ListLabel
+    Friend WithEvents pnExtendedView As System.Windows.Forms.Panel
+    Friend WithEvents pnExProfile As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,19 @@
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using System.CodeDom.Compiler;
+using System.ComponentModel.Design;
+using System.Diagnostics;
+namespace CS1504NET.My {
+    [StandardModule()]
+    [HideModuleName()]
+    [DebuggerNonUserCode]
+    internal sealed class MySettingsProperty
+    {
+        [HelpKeyword("My.Settings")]
+        internal static MySettings Settings {
+            get {
+                return MySettings.Default;
+            }
+        }
+    }
+}
