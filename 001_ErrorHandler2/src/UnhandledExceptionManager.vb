@@ -12,7 +12,7 @@ Imports Logging
 Public Class UnhandledExceptionManager
     Implements IDelegates
 
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType())
     Private errorLogger As ILogAbstract = logmanager.getErrorLogger(Me.GetType)
 
@@ -76,7 +76,7 @@ Public Class UnhandledExceptionManager
                                                                    My.Resources.ErrorDetails.UnhandledExceptionMeaning,
                                                                    My.Resources.ErrorDetails.UnhandledExceptionAction,
                                                                    errProcessor.LocalizedException,
-                                                                   Logging.WELNOLINLogManager.pProgrammname)
+                                                                   Logging.IWRLogManager.pProgrammname)
             ' Modal; the process is not ended until the user closes it.
             unhandledExceptionDialog.ShowDialog()
         End If

@@ -433,7 +433,7 @@ Partial Public Class fMain
             WELNOLIN_WIN.IO.ExecShell(ralmetec.sPathProg & "\logfiles", "", ProcessWindowStyle.Normal)
         Else
             MsgBox(String.Format(translate.GetString("fMain_Debug2"), vbNewLine))
-            logmanager.setLoggingLevel(logger, WELNOLINLogManager.LOGLEVEL_DEBUG)
+            logmanager.setLoggingLevel(logger, IWRLogManager.LOGLEVEL_DEBUG)
             logger.DebugFormat("{0}:{1}: {2}", Me.GetType(), System.Reflection.MethodInfo.GetCurrentMethod.Name, "Debug gesetzt!")
         End If
         ralmetec.bDebugging = mnHDebug.Checked

@@ -1,9 +1,9 @@
 Public Class frmLog
-    Private logmanager As Logging.WELNOLINLogManager
+    Private logmanager As Logging.IWRLogManager
     Private logger As Logging.ILogAbstract
 
     Public Sub New()
-        logmanager = Logging.WELNOLINLogManager.getInstance
+        logmanager = Logging.IWRLogManager.getInstance
         logger = logmanager.getLogger(Me.GetType)
         InitializeComponent()
     End Sub

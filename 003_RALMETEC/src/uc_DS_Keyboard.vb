@@ -7,7 +7,7 @@ Imports WELNOLIN_ALLG_WIN.WELNOLIN_WIN.Windows.Forms
 
 Partial Public Class uc_DS_Keyboard
     Implements IConfigForm
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance()
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType())
     Private actListbox As ListBox ' letzten Listchanger speichern
 

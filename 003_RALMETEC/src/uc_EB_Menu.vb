@@ -7,7 +7,7 @@ Public Class uc_EB_Menu
     Implements IConfigForm
 
     Dim tvMenu As TriStateTreeView
-    Private logmanager As Logging.WELNOLINLogManager = Logging.WELNOLINLogManager.getInstance
+    Private logmanager As Logging.IWRLogManager = Logging.IWRLogManager.getInstance
     Private logger As Logging.ILogAbstract = logmanager.getLogger(Me.GetType())
     Private objTreeNode1 As TreeNode
     Private objTreeNode2 As TreeNode

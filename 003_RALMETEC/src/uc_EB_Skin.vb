@@ -16,7 +16,7 @@ Imports Logging
 Public Class uc_EB_Skin
     Implements IConfigForm
 
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance()
     Private logger As ILogAbstract = logmanager.getLogger([GetType]())
 
 #Region "Properties"

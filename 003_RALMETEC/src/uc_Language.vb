@@ -8,7 +8,7 @@ Imports RALMETEC.RalmetecV8.Design
 Public Class uc_Language
     Implements IAssistent
 
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance()
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType())
 
 

@@ -11,7 +11,7 @@ Public Class uc_PollPort
     Inherits System.Windows.Forms.UserControl
     Implements IAssistent
 
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType())
     '#####################################################
     '## Deklarationen für alle User-Controls ###

@@ -8,7 +8,7 @@ Imports Logging
 ''' </summary>
 Public Class uc_Set_License : Implements IAssistent
 
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance()
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType())
 
     Dim _scanner As Scanner

@@ -3,7 +3,7 @@ Imports Logging
 
 Public Class uc_Set_Proxy
     Implements IAssistent
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance()
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType())
     Private bLoggedIn As Boolean
 

@@ -6,7 +6,7 @@ Imports Logging
 Public Class uc_Set_Webshop
     Implements IAssistent
 
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance
     Private logger As ILogAbstract = logmanager.getLogger(Me.GetType)
 
     Private bLoggedIn As Boolean

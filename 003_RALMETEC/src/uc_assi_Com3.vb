@@ -12,7 +12,7 @@ Public Class uc_assi_Com3
     Implements IAssistent
 
 #Region "DeclareLokalVars"
-    Private logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Private logmanager As IWRLogManager = IWRLogManager.getInstance()
     Private logger As ILogAbstract = logmanager.getLogger([GetType])
 
     Private bLoggedIn As Boolean

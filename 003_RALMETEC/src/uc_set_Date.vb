@@ -6,7 +6,7 @@ Public Class uc_set_Date
 
     Private _Scanner As Scanner
 
-    Dim logmanager As WELNOLINLogManager = WELNOLINLogManager.getInstance()
+    Dim logmanager As IWRLogManager = IWRLogManager.getInstance()
     Dim logger As ILogAbstract = logmanager.getLogger(Me.GetType())
 
     Public Sub New(Scanner As Scanner)

@@ -21,7 +21,7 @@ Public Class Allg
     ''' </summary>
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As Integer
 
-    Private Shared logmanager As WELNOLINLogManager = Logging.WELNOLINLogManager.getInstance
+    Private Shared logmanager As IWRLogManager = Logging.IWRLogManager.getInstance
     Private Shared logger As ILogAbstract = logmanager.getLogger(GetType(Allg))
     Private Shared errorLogger As ILogAbstract = logmanager.getErrorLogger(GetType(Allg))
 
