@@ -6,4 +6,4 @@ export MONO_IOMAP=all
 dotnet build RALMETEC.sln -nologo -v:q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 run() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a "$@"; fi; }
-run mono "$runner" out/VbTests/VbTests.dll out/CsTests/CsTests.dll -parallel none -noshadow "$@"
+run mono "$runner" out/*.Tests/*.Tests.dll -parallel none -noshadow "$@"
