@@ -29,10 +29,10 @@ Public Class Scanner
     ''' <summary>
     ''' Both callbacks raise the same event, so subscribers cannot tell data from polling.
     ''' </summary>
-    Public Sub DataReceived() Implements IDelegates.DataReceived
+    Public Sub DataReceived() Implements ScannerInterface.IDelegates.DataReceived
         RaiseEvent ScanEvent(Me)
     End Sub
-    Public Sub PollingEvent() Implements IDelegates.PollingEvent
+    Public Sub PollingEvent() Implements ScannerInterface.IDelegates.PollingEvent
         RaiseEvent ScanEvent(Me)
     End Sub
 #End Region
@@ -45,14 +45,14 @@ Public Class Scanner
         Try
             If Not objScanner Is Nothing Then
                 objScanner.pComPort = Port
-                objScanner.pComBaud = iBaud
                 objScanner.pSuffix = sSuffix
                 _Port = Port
-                ' Port and baud are set before Init, and polling is started only after the
+                ' The port is set before Init; the baud (0 = none given) and polling only once the
                 ' connection has opened.
                 Dim objParam As SerialParameters = get_Param(sParam)
                 objScanner.Init(Port, iBaud, Me, objParam)
                 If objScanner.OpenConn Then
+                    If iBaud > 0 Then objScanner.pComBaud = iBaud
                     If bWithEvents Then objScanner.Polling(True)
                     Application.DoEvents()
                     connect_scanner = True

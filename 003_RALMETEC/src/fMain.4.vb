@@ -524,8 +524,6 @@ Partial Public Class fMain
 
         ' The profile is written and the scanner rebuilt only when the model actually changed.
         If scDevice.sScannerModel <> profile.sScanner Then
-            profile.sScanner = scDevice.sScannerModel
-            writeConfigProfile(ralmetec.sProfile)
             ScannerChanged(scDevice.sScannerModel, False)
         End If
     End Sub
@@ -711,8 +709,9 @@ Partial Public Class fMain
     Private Sub ScannerChanged(ByVal sScanner As String, ByVal reInit As Boolean)
 
         Try
+            Dim bChanged As Boolean = sScanner <> profile.sScanner
             ' With reInit the scanner is rebuilt even when the model is unchanged.
-            If sScanner <> profile.sScanner Or reInit Then
+            If bChanged Or reInit Then
                 Try
                     ' Errors while closing the old connection are ignored so a broken connection
                     ' does not block the switch.
@@ -730,7 +729,7 @@ Partial Public Class fMain
                 _actScanner = _Scanner
             End If
 
-            If sScanner <> profile.sScanner Then
+            If bChanged Then
                 scDevice.sPortBaud = scDevice.sDefaultBaud
             End If
 

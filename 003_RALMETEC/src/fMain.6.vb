@@ -136,6 +136,7 @@ Partial Class fMain
         For Each oScanner As Scanner In pollDeviceList
             oScanner.close_scanner(modDeclarations.scDevice.bWithEvents)
         Next
+        pollDeviceList.Clear()
         AddHandler _Scanner.ScanEvent, AddressOf Delegated_Scan_Event
         If Not _Scanner.connect_scanner(modDeclarations.scDevice.sPort, CInt(modDeclarations.scDevice.sPortBaud), modDeclarations.scDevice.sPortSuffix, modDeclarations.scDevice.sPortParameter, modDeclarations.scDevice.bWithEvents, True) Then
             SetLog(modDeclarations.translate.GetString("fMain_Log14"))

@@ -398,10 +398,11 @@ Public Class OPN2002
                 Try
                     Dim dummy As Integer
                     dummy = Opticon.csp2.GetPacket(packet, i)
+                    If dummy < 0 Then Throw BestimmeException(dummy)
                     ' The column order must match the constructor: timestamp, barcode, code type,
                     ' port.
                     inhaltAll.Rows.Add(packet.dtTimestamp, packet.strBarData, packet.strId, comPort)
-                Catch ex As Exception 'Über einige Zeiten sind keine Daten vorhanden.
+                Catch ex As Exception When Not TypeOf ex Is ScannerInterface.ScannerException 'Über einige Zeiten sind keine Daten vorhanden.
                     fehler = True
                     ' A packet that cannot be read still gets a row, with this fixed placeholder
                     ' timestamp.
@@ -482,7 +483,7 @@ Public Class OPN2002
         If zwErg = 0 Then
             Return time
         Else
-            Me.BestimmeException(zwErg)
+            Throw Me.BestimmeException(zwErg)
         End If
 
     End Function
