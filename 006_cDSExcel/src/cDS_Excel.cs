@@ -291,7 +291,7 @@ namespace cDS_Excel
                     {
                         // Each data column must appear among the sheet headers; extra sheet
                         // columns are allowed and column order is not compared.
-                        if (Array.IndexOf(headers, sDatensatz.Columns[i].ColumnName.Trim()) == -1) // not found
+                        if (Array.IndexOf(headers, sDatensatz.Columns[i].ColumnName.Trim().Replace(".", "_")) == -1) // not found
                         {
                             equalSchema = false;
                             break;

@@ -319,7 +319,7 @@ namespace cDS_FTP
 			Uri URI;
 			Uri connectUri = sServer;
 			if (iPort != -1)
-				connectUri = new Uri(sServer.OriginalString + ":" + Conversions.ToString(iPort));
+				connectUri = new UriBuilder(sServer) { Port = iPort }.Uri;
 
 			// The target path and file name are joined without a separator, so the target path
 			// must end with "/" if it names a directory.
