@@ -1,4 +1,4 @@
-Namespace alveTro
+Namespace WebBrowserIntern
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmWebBrowser
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.Net
 
-Namespace alveTro
+Namespace WebBrowserIntern
 Public Class frmWebBrowser
 
     Private _Url As String
@@ -13,6 +13,7 @@ Public Class frmWebBrowser
     Private _ProxyUser As String
     Private _ProxyPassword As String
     Private _ProxyDomain As String
+    Private _UseExternBrowser As Boolean
 
     Private proxy As IWebProxy
 
@@ -101,6 +102,20 @@ Public Class frmWebBrowser
     End Property
 
     ''' <summary>
+    ''' When set, the system's browser opens the pages and this form is not shown.
+    ''' The form fill of a pDataTable needs the internal browser, so in that mode only the page
+    ''' opens.
+    ''' </summary>
+    Public Property pUseExternBrowser As Boolean
+        Get
+            Return _UseExternBrowser
+        End Get
+        Set(value As Boolean)
+            _UseExternBrowser = value
+        End Set
+    End Property
+
+    ''' <summary>
     ''' Set the properties before the form is shown. Loading starts here, and the mode is chosen
     ''' only once.
     ''' </summary>
@@ -143,6 +158,49 @@ Public Class frmWebBrowser
         End If
 
         Application.UseWaitCursor = False
+    End Sub
+
+    ''' <summary>
+    ''' With pUseExternBrowser, showing the form opens the pages in the system's browser instead;
+    ''' the form stays hidden and is released.
+    ''' </summary>
+    Protected Overrides Sub SetVisibleCore(value As Boolean)
+        If value AndAlso _UseExternBrowser Then
+            Try
+                Open_ExternBrowser()
+            Finally
+                Me.Dispose()
+            End Try
+        Else
+            MyBase.SetVisibleCore(value)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the addresses of Call_WebUrl, in its order, in the system's browser.
+    ''' </summary>
+    Private Sub Open_ExternBrowser()
+        If _Url <> String.Empty Then
+            If _Url2 Is Nothing OrElse _Url2.ToLower.IndexOf("http") = -1 Then
+                Start_Browser(_Url & _Url2)
+            Else
+                Start_Browser(_Url)
+            End If
+        End If
+        If _Url2 <> String.Empty AndAlso _Url2.ToLower.IndexOf("http") <> -1 Then Start_Browser(_Url2)
+        If _UrlEnd <> String.Empty Then Start_Browser(_UrlEnd)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's shell execute fails for a web address even where xdg-open is installed, so on Unix
+    ''' the address goes to xdg-open itself, escaped so that its quotes and spaces stay in it.
+    ''' </summary>
+    Private Shared Sub Start_Browser(url As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & New Uri(url).AbsoluteUri & """")
+        Else
+            Process.Start(url)
+        End If
     End Sub
 
     ''' <summary>

@@ -306,7 +306,15 @@ namespace solviLia
 					{
 						throw new WebException("Web Scripts Request: " + text);
 					}
-					System.Diagnostics.Process.Start(uri.AbsoluteUri);
+					// Mono's shell execute fails for web addresses even where xdg-open is installed; on Unix xdg-open gets the address itself.
+					if (Environment.OSVersion.Platform == PlatformID.Unix)
+					{
+						System.Diagnostics.Process.Start("xdg-open", "\"" + uri.AbsoluteUri + "\"");
+					}
+					else
+					{
+						System.Diagnostics.Process.Start(uri.AbsoluteUri);
+					}
 					break;
 				}
 				}
@@ -328,8 +336,9 @@ namespace solviLia
 
 		private void getBoundary()
 		{
+			// Multipart lines end in CRLF (RFC 2046) on every system, not in Environment.NewLine.
 			boundary = "----------" + DateTime.Now.Ticks.ToString("x");
-			boundaryBytes = Encoding.ASCII.GetBytes(Environment.NewLine + "--" + boundary + "--" + Environment.NewLine);
+			boundaryBytes = Encoding.ASCII.GetBytes("\r\n" + "--" + boundary + "--" + "\r\n");
 		}
 
 		private void getPostHeader()
@@ -337,17 +346,17 @@ namespace solviLia
 			StringBuilder stringBuilder = new StringBuilder();
 			stringBuilder.Append("--");
 			stringBuilder.Append(boundary);
-			stringBuilder.Append(Environment.NewLine);
+			stringBuilder.Append("\r\n");
 			stringBuilder.Append("Content-Disposition: form-data; name=\"");
 			stringBuilder.Append(sFILEFORMNAME);
 			stringBuilder.Append("\"; filename=\"");
 			stringBuilder.Append(Path.GetFileName(sDatei));
 			stringBuilder.Append("\"");
-			stringBuilder.Append(Environment.NewLine);
+			stringBuilder.Append("\r\n");
 			stringBuilder.Append("Content-Type: ");
 			stringBuilder.Append("application/octet-stream");
-			stringBuilder.Append(Environment.NewLine);
-			stringBuilder.Append(Environment.NewLine);
+			stringBuilder.Append("\r\n");
+			stringBuilder.Append("\r\n");
 			postHeader = stringBuilder.ToString();
 			postHeaderBytes = Encoding.UTF8.GetBytes(postHeader);
 		}
