@@ -491,6 +491,11 @@ Public Class CE
 
     End Function
 
+    ' The terminal has no clock to read, as SetTime above has none to set.
+    Public Overrides Function GetTime() As Date
+        Throw New ScannerInterface.ScannerException("Funktion steht nicht zur Verfügung.")
+    End Function
+
     Public Overrides Sub Init(comPort As String, baudRate As Integer, Optional delegates As IDelegates = Nothing, _
                               Optional serialPrameters As serialParameters = Nothing)
 

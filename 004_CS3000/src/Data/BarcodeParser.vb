@@ -86,10 +86,10 @@ Public Class BarcodeParser
 
                     If [date] = False Then
                         'there is no date
-                        dt = IIf(ts.HasValue, New DateTime(ts.Value.Ticks), Nothing)
+                        dt = If(ts.HasValue, New DateTime(ts.Value.Ticks), CType(Nothing, DateTime?))
                     Else
                         'there is a date and a time
-                        dt = IIf(ts.HasValue, dt.Value.Add(ts.Value), dt)
+                        dt = If(ts.HasValue, dt.Value.Add(ts.Value), dt)
                     End If
                 Else
                     If [date] Then

@@ -24,10 +24,9 @@ Public Class LineReader
             Dim line As String
             line = ds.ReadLine()
 
-            ' Reading stops at the first empty line, so lines after a blank line are never
-            ' returned.
-            While Not String.IsNullOrEmpty(line)
-                result.Add(line)
+            ' Empty lines are skipped; reading goes on to the end of the file.
+            While line IsNot Nothing
+                If line <> "" Then result.Add(line)
                 line = ds.ReadLine()
             End While
 

@@ -62,9 +62,9 @@ Public Class BarcodeParser
                 If Not [date] Then
                     ' Without a date the time counts from DateTime.MinValue, so 13:05:00 becomes
                     ' 0001-01-01 13:05:00.
-                    tstamp = IIf(tscanner.HasValue, New DateTime(tscanner.Value.Ticks), Nothing)
+                    tstamp = If(tscanner.HasValue, New DateTime(tscanner.Value.Ticks), CType(Nothing, DateTime?))
                 Else
-                    tstamp = IIf(tscanner.HasValue, tstamp.Value.Add(tscanner.Value), tstamp)
+                    tstamp = If(tscanner.HasValue, tstamp.Value.Add(tscanner.Value), tstamp)
                 End If
                 offset += 1
             End If
@@ -115,13 +115,13 @@ Public Class BarcodeParser
         If String.IsNullOrEmpty(token) Then Return Nothing
         Dim t As Nullable(Of TimeSpan)
         Dim tokens As String() = token.Split(":"c)
-        ' In 12h format the seconds must be followed by am or pm. pm adds 12 hours, so
-        ' "03:15:20pm" gives 15:15:20.
+        ' In 12h format the seconds must be followed by am or pm. The hour is taken mod 12 and pm
+        ' adds 12 hours, so "03:15:20pm" gives 15:15:20 and "12:30:00am" gives 0:30:00.
         If format = "12h" And tokens(2).Substring(2) = String.Empty Then Throw New ArgumentException("Falsches Zeitformat!")  '12h > SSam/pm
         If format = "12h" Then
             Dim incr As Integer = 0
             If tokens(2).Substring(2) = "pm" Then incr = 12
-            t = New TimeSpan(Integer.Parse(tokens(0)) + incr, Integer.Parse(tokens(1)), Integer.Parse(tokens(2).Substring(0, 2)))
+            t = New TimeSpan(Integer.Parse(tokens(0)) Mod 12 + incr, Integer.Parse(tokens(1)), Integer.Parse(tokens(2).Substring(0, 2)))
         ElseIf format = "24h" Then  '24H > SS
             t = New TimeSpan(Integer.Parse(tokens(0)), Integer.Parse(tokens(1)), Integer.Parse(tokens(2)))
         End If
