@@ -523,10 +523,14 @@ Public Class ErrorProcessor
 
 
         Dim smtp As New SmtpClient
+        ' The keys MailServer and MailPort of the ExceptionManager/generalSettings section override the Consts.
+        Dim generalSettings As System.Collections.Specialized.NameValueCollection = System.Configuration.ConfigurationManager.GetSection("ExceptionManager/generalSettings")
         smtp.Host = mailServer
+        If generalSettings IsNot Nothing AndAlso generalSettings.Item("MailServer") <> "" Then smtp.Host = generalSettings.Item("MailServer")
         Dim basicAuthenticationInfo As New System.Net.NetworkCredential(mailUserName, mailUserPassword)
         smtp.Credentials = basicAuthenticationInfo
         smtp.Port = mailPort
+        If generalSettings IsNot Nothing AndAlso generalSettings.Item("MailPort") <> "" Then smtp.Port = CInt(generalSettings.Item("MailPort"))
         smtp.EnableSsl = mailSSLEnabled
         smtp.Timeout = mailResponseTimeMax
 

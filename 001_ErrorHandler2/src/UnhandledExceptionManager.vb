@@ -37,7 +37,7 @@ Public Class UnhandledExceptionManager
     End Sub
 
     Public Sub [AddHandler]()
-        Dim parentAssembly As Assembly = ErrorProcessor.getParentAssembly()
+        ErrorProcessor.getParentAssembly()
 
         ' With a debugger attached and ignoreDebugErrors set, no handler is registered, so
         ' exceptions reach the debugger.

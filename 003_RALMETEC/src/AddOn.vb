@@ -65,7 +65,7 @@ Public Class AddOn
                 Case 1
                     Dim browser As New WebBrowserIntern.frmWebBrowser()
                     browser.pUrl = objAddOn.WebShopUrl
-                    browser.pProxy = Allg.ProxySettings(browser.pProxyUrl, browser.pProxyUser, browser.pProxyPassword, browser.pProxyDomain, browser.pProxyByPass)
+                    browser.pProxy = Allg.get_ProxySettings(browser.pProxyUrl, browser.pProxyUser, browser.pProxyPassword, browser.pProxyDomain, browser.pProxyByPass)
                     browser.Show()
                     ' Show is modeless, so releasing the reference leaves the window open.
                     browser = Nothing

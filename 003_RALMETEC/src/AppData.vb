@@ -1,4 +1,4 @@
-Imports WELNOLIN_ALLG_WIN
+Imports IWR_ALLG_WIN
 
 ''' <summary>
 ''' Single shared access point to stored settings. The read-only properties read My.Settings on each
@@ -431,10 +431,10 @@ Public Class AppData
 
         ' Missing keys read as empty, so empty arguments against a file without these keys write
         ' nothing.
-        If (WELNOLIN_WIN.IO.INIRead(sFile, "GLOBAL", "PROFILE", "") <> Profile) Or
-            (WELNOLIN_WIN.IO.INIRead(sFile, "LIC", "DEMO", "") <> sLicDemo) Then
-            WELNOLIN_WIN.IO.INIWrite(sFile, "GLOBAL", "PROFILE", Profile)
-            WELNOLIN_WIN.IO.INIWrite(sFile, "LIC", "DEMO", sLicDemo)
+        If (IWR_WIN.IO.INIRead(sFile, "GLOBAL", "PROFILE", "") <> Profile) Or
+            (IWR_WIN.IO.INIRead(sFile, "LIC", "DEMO", "") <> sLicDemo) Then
+            IWR_WIN.IO.INIWrite(sFile, "GLOBAL", "PROFILE", Profile)
+            IWR_WIN.IO.INIWrite(sFile, "LIC", "DEMO", sLicDemo)
         End If
 
     End Sub
@@ -477,7 +477,7 @@ Public Class AppData
     ''' </summary>
     Public Sub saveWebshopData(User As String, Pw As String, bRemember As Boolean)
         My.Settings.webshopUser = User
-        My.Settings.webshopPw = "crypt[" & WELNOLIN_WIN.Allg.cryptStringWith3Des(Pw, "RALMETEC") & "]"
+        My.Settings.webshopPw = "crypt[" & IWR_WIN.Allg.cryptStringWith3Des(Pw, "RALMETEC") & "]"
         My.Settings.webShopLoginRemember = bRemember
         My.Settings.Save()
     End Sub
@@ -512,14 +512,14 @@ Public Class AppData
         ' A missing QUESTION key reads as "[keine Frage hinterlegt]", so passing that exact text
         ' when no key exists counts as unchanged. The same applies to an empty password or answer
         ' when those keys are missing.
-        If (WELNOLIN_WIN.IO.INIRead(sFile, "ADMIN", "PW", "") <> passWord) Or
-            (WELNOLIN_WIN.IO.INIRead(sFile, "ADMIN", "QUESTION", "[keine Frage hinterlegt]") <> Question) Or
-            (WELNOLIN_WIN.IO.INIRead(sFile, "ADMIN", "ANSWER", "") <> Answer) Then
+        If (IWR_WIN.IO.INIRead(sFile, "ADMIN", "PW", "") <> passWord) Or
+            (IWR_WIN.IO.INIRead(sFile, "ADMIN", "QUESTION", "[keine Frage hinterlegt]") <> Question) Or
+            (IWR_WIN.IO.INIRead(sFile, "ADMIN", "ANSWER", "") <> Answer) Then
 
             ' When check_Rights returns False for the file, a critical message built from the
             ' Err_Rechte texts is shown. The three writes below still run afterwards.
             If RalmetecV8.Allg.check_Rights(sFile) = False Then
-                WELNOLIN_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("Err_Rechte1"), sFile) &
+                IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("Err_Rechte1"), sFile) &
                                                   vbNewLine &
                                                   String.Format(translate.GetString("Err_Rechte2")) &
                                                   vbNewLine & vbNewLine &
@@ -527,9 +527,9 @@ Public Class AppData
                                                   MsgBoxStyle.Critical, "Meldung", "", "", False)
             End If
 
-            WELNOLIN_WIN.IO.INIWrite(sFile, "ADMIN", "PW", passWord)
-            WELNOLIN_WIN.IO.INIWrite(sFile, "ADMIN", "QUESTION", Question)
-            WELNOLIN_WIN.IO.INIWrite(sFile, "ADMIN", "ANSWER", Answer)
+            IWR_WIN.IO.INIWrite(sFile, "ADMIN", "PW", passWord)
+            IWR_WIN.IO.INIWrite(sFile, "ADMIN", "QUESTION", Question)
+            IWR_WIN.IO.INIWrite(sFile, "ADMIN", "ANSWER", Answer)
         End If
 
     End Sub

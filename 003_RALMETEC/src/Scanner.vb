@@ -245,7 +245,7 @@ Public Class Scanner
         ' ignored.
         If tmp And Delete Then
             Try
-                IO.File.Delete(Source)
+                System.IO.File.Delete(Source)
             Catch ex As Exception
             End Try
         End If

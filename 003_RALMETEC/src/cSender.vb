@@ -737,7 +737,7 @@ Public Class cSender
             ' reports\List.lbl; all layouts share one PrintType.
             Dim myLayouts = actProfile.PrintLayout.Split(",")
             'auf evt mehrer Layouts prüfen, dann mehere Ausdrucke vornehmen
-            For Each layout In myLayouts
+            For Each layout As String In myLayouts
                 filename = ralmetec.sPathApp & "\reports\" & layout.Trim()
                 If actProfile.PrintType = 1 Then
                     filename = filename & ".lbl"

@@ -544,6 +544,7 @@ Partial Public Class fMain
     Private Sub NotifyTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NotifyTimer.Tick
         ' m cycles through 1 to 11, so each tick shows the next of NI_1.ico to NI_11.ico from the
         ' Images folder.
+        Static m As Integer
         m = m + 1
 
         If m > 11 Then

@@ -21,7 +21,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports WebBrowserIntern
 Imports combit.ListLabel23
-Imports WELNOLIN_ALLG_WIN
+Imports IWR_ALLG_WIN
 
 Partial Public Class fMain
     Inherits System.Windows.Forms.Form
@@ -264,7 +264,7 @@ Partial Public Class fMain
                     End Using
 
                     w.Enabled = False
-                    WELNOLIN_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_Export2"), SaveFileDialog1.FileName), Microsoft.VisualBasic.MsgBoxStyle.Information, "Meldung", "", "", False)
+                    IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_Export2"), SaveFileDialog1.FileName), Microsoft.VisualBasic.MsgBoxStyle.Information, "Meldung", "", "", False)
                 End If
             End With
         Catch ex As Exception
@@ -307,7 +307,7 @@ Partial Public Class fMain
                     End Using
 
                     w.Enabled = False
-                    WELNOLIN_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_Import1"), vbNewLine), Microsoft.VisualBasic.MsgBoxStyle.Information, "Meldung", "", "", False)
+                    IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_Import1"), vbNewLine), Microsoft.VisualBasic.MsgBoxStyle.Information, "Meldung", "", "", False)
                     ' After an import the user picks which profile to load, since the archive may
                     ' hold a different one.
                     Choose_Profile()
@@ -353,7 +353,7 @@ Partial Public Class fMain
 
 
     Private Sub mnSDeviceManager_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnSDeviceManager.Click
-        WELNOLIN_WIN.IO.ExecShell("rundll32.exe", "devmgr.dll,DeviceManager_Execute", ProcessWindowStyle.Normal)
+        IWR_WIN.IO.ExecShell("rundll32.exe", "devmgr.dll,DeviceManager_Execute", ProcessWindowStyle.Normal)
     End Sub
 
     Private Sub cmdDtPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnDPrint.Click
@@ -405,7 +405,7 @@ Partial Public Class fMain
     End Sub
 
     Private Sub mnHManual_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnHManual.Click
-        WELNOLIN_WIN.IO.ExecShell(ralmetec.helpLink, "", ProcessWindowStyle.Normal)
+        IWR_WIN.IO.ExecShell(ralmetec.helpLink, "", ProcessWindowStyle.Normal)
     End Sub
 
     Private Sub mnHUpdate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnHUpdate.Click
@@ -418,7 +418,7 @@ Partial Public Class fMain
     End Sub
 
     Private Sub mnHSupport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnHSupport.Click
-        WELNOLIN_WIN.IO.ExecShell(ralmetec.remoteSupportLink, "", ProcessWindowStyle.Normal)
+        IWR_WIN.IO.ExecShell(ralmetec.remoteSupportLink, "", ProcessWindowStyle.Normal)
     End Sub
 
     Private Sub mnHProt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnHProt.Click
@@ -430,7 +430,7 @@ Partial Public Class fMain
         ' Turning debug off shows the log folder. Turning it on raises the logger to debug level.
         If ralmetec.bDebugging Then
             MsgBox(String.Format(translate.GetString("fMain_Debug1"), vbNewLine, ralmetec.sPathProg & "\logfiles"))
-            WELNOLIN_WIN.IO.ExecShell(ralmetec.sPathProg & "\logfiles", "", ProcessWindowStyle.Normal)
+            IWR_WIN.IO.ExecShell(ralmetec.sPathProg & "\logfiles", "", ProcessWindowStyle.Normal)
         Else
             MsgBox(String.Format(translate.GetString("fMain_Debug2"), vbNewLine))
             logmanager.setLoggingLevel(logger, IWRLogManager.LOGLEVEL_DEBUG)
@@ -518,7 +518,7 @@ Partial Public Class fMain
             End If
         Loop While x <= 3
         ' The test is offered however the wizard was left, including through Exit.
-        If WELNOLIN_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_Assi1"), vbNewLine), MsgBoxStyle.YesNo, "Meldung", "", "", False) = MsgBoxResult.Yes Then
+        If IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_Assi1"), vbNewLine), MsgBoxStyle.YesNo, "Meldung", "", "", False) = MsgBoxResult.Yes Then
             ScanTest_Clicked()
         End If
 
@@ -602,7 +602,7 @@ Partial Public Class fMain
         ' is asked whether to resend the last scans, which are then copied into it.
         If ralmetec.last_dtScans IsNot Nothing AndAlso ralmetec.last_dtScans.Rows.Count > 0 Then
             If Not ralmetec.act_dtScans.Rows.Count = 0 OrElse
-                WELNOLIN_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_SendTo11"), vbNewLine), MsgBoxStyle.YesNo, translate.GetString("fMain_SendTo1"), "", "", False) = MsgBoxResult.Yes Then
+                IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("fMain_SendTo11"), vbNewLine), MsgBoxStyle.YesNo, translate.GetString("fMain_SendTo1"), "", "", False) = MsgBoxResult.Yes Then
                 If ralmetec.act_dtScans.Rows.Count = 0 Then
                     ralmetec.act_dtScans = copy_Datatable(ralmetec.last_dtScans)
                 End If
@@ -739,7 +739,7 @@ Partial Public Class fMain
                 Dim appConfigFile As String
                 Try
                     appConfigFile = ralmetec.sPathMyDoc & "\tmp\" & sScanner & ".ini" 'Ini.pfad
-                    scDevice.sPort = WELNOLIN_WIN.IO.INIRead(appConfigFile, "SCANNER", "PORT", "-1")
+                    scDevice.sPort = IWR_WIN.IO.INIRead(appConfigFile, "SCANNER", "PORT", "-1")
                     ' If get_ScannerPort throws, the value read from the INI file, or "-1" when
                     ' none is stored, stays in sPort.
                     scDevice.sPort = _Scanner.get_ScannerPort
@@ -772,7 +772,7 @@ Partial Public Class fMain
 
     Private Sub webDoc_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.HtmlElementEventArgs) Handles webDoc.Click
         Dim s As String
-        s = CType(webDoc.DomDocument.parentWindow.event.srcElement, mshtml.IHTMLElement).tagName
+        s = webDoc.DomDocument.parentWindow.event.srcElement.tagName
 
         ' Only clicks on form fields mark the page as changed, not clicks on plain text or links.
         If s = "INPUT" OrElse s = "TEXTAREA" OrElse s = "SELECT" Then
@@ -786,7 +786,7 @@ Partial Public Class fMain
         ' way, so the question is asked once per set of changes.
         If bChanges Then
             Dim t As MsgBoxResult
-            t = WELNOLIN_WIN.Windows.Forms.Message_Box(translate.GetString("fMain_Save1"), vbYesNo, translate.GetString("fMain_Save2"), "", "", False)
+            t = IWR_WIN.Windows.Forms.Message_Box(translate.GetString("fMain_Save1"), vbYesNo, translate.GetString("fMain_Save2"), "", "", False)
             If t = MsgBoxResult.Yes Then
 
                 write_ConfigProfile_Scannerparameter_From_Browser(ralmetec.sProfile, WebBrowser1)

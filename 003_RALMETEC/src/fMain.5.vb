@@ -12,6 +12,7 @@ Imports IWR_ALLG_WIN.IWR_WIN.Windows.Forms
 Imports IWR_ALLG_WIN.IWR_WIN
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports RALMETEC.RalmetecV8
+Imports Allg = RALMETEC.RalmetecV8.Allg
 Imports System.Reflection
 
 Partial Public Class fMain
@@ -675,7 +676,7 @@ Partial Public Class fMain
 
             mnCDelete.Visible = scDevice.bWithDelete
             mnCSend.Visible = scDevice.bWithSendFile
-            mnUShopLogin.Visible = ralmetec.profile.WebEnabled
+            mnUShopLogin.Visible = profile.WebEnabled
             mnKLoadFromSc.Visible = scDevice.bCfgFromScanner
             mnKSend.Visible = scDevice.bCfgFromScanner
 

@@ -254,7 +254,7 @@ Partial Class fMain
         ListViewScans = RalmetecV8.Design.FillListview(ListViewScans, dt, 0, True, True)
     End Sub
 
-    Private Sub IViewRefresh_SetLog(ByVal sText As String) Implements IViewRefresh.SetLog
+    Public Sub SetLog(ByVal sText As String) Implements IViewRefresh.SetLog
         _SetLog(sText)
     End Sub
 

@@ -19,7 +19,7 @@ Public Class frmLicScanner
     Private Sub miNew_Click(sender As Object, e As EventArgs) Handles miNew.Click
 
         ' The list is only reloaded when the check returns True.
-        If _Scanner.check_ScannerLicence("new") = True Then
+        If New cReg().checkScannerLicence("new") = True Then
             fill_ListView()
         End If
     End Sub
@@ -28,7 +28,7 @@ Public Class frmLicScanner
 
         If ListView.SelectedItems.Count > 0 Then
 
-            If _Scanner.check_ScannerLicence(ListView.SelectedItems(0).Text) = True Then
+            If New cReg().checkScannerLicence(ListView.SelectedItems(0).Text) = True Then
                 fill_ListView()
             End If
         Else
@@ -40,7 +40,7 @@ Public Class frmLicScanner
 
     Private Sub ListView_DoubleClick(sender As Object, e As EventArgs) Handles ListView.DoubleClick
 
-        If _Scanner.check_ScannerLicence(ListView.SelectedItems(0).Text) = True Then
+        If New cReg().checkScannerLicence(ListView.SelectedItems(0).Text) = True Then
             fill_ListView()
         End If
     End Sub
@@ -50,7 +50,7 @@ Public Class frmLicScanner
         If ListView.SelectedItems.Count > 0 Then
             Dim sSN As String = ListView.SelectedItems(0).Text
 
-            IWR.IO.INIWrite(ralmetec.sPathApp & "\lic.ini", "scanner", sSN, Nothing)
+            IWR_ALLG_WIN.IWR_WIN.IO.INIWrite(ralmetec.sPathApp & "\lic.ini", "scanner", sSN, Nothing)
             fill_ListView()
         Else
             show_Message(translate.GetString("frmLicScanner1"), MsgBoxStyle.Critical, "")
@@ -66,7 +66,7 @@ Public Class frmLicScanner
         Dim data() As String
         Dim i As Integer
 
-        ScannerSns = RalmetecV5.Allg.getScannerLicences()
+        ScannerSns = New cReg().getScannerLicences()
 
         ' Export only starts when getScannerLicences returns a list; otherwise the user gets
         ' frmLicScanner4.
@@ -90,13 +90,13 @@ Public Class frmLicScanner
 
                     ' Splitting on vbNullChar treats the section-only read as a list of serial
                     ' numbers; each one is then read again for its licence.
-                    data = IWR.IO.INIRead(ralmetec.sPathApp & "\lic.ini", "scanner").Split(vbNullChar)
+                    data = IWR_ALLG_WIN.IWR_WIN.IO.INIRead(ralmetec.sPathApp & "\lic.ini", "scanner").Split(vbNullChar)
 
                     ' Each line is written as serial=licence, the same form the import handler
                     ' splits on.
                     For i = 0 To data.Length - 1
                         Datei.WriteLine(data(i) & "=" _
-                                        & IWR.IO.INIRead(ralmetec.sPathApp & "\lic.ini", "scanner", data(i), ""))
+                                        & IWR_ALLG_WIN.IWR_WIN.IO.INIRead(ralmetec.sPathApp & "\lic.ini", "scanner", data(i), ""))
 
                     Next
 
@@ -143,7 +143,7 @@ Public Class frmLicScanner
                         ' second '=' is stored as the licence.
                         SNO = strLine.Split("=")
 
-                        IWR.IO.INIWrite(ralmetec.sPathApp & "\lic.ini", "scanner", SNO(0), SNO(1))
+                        IWR_ALLG_WIN.IWR_WIN.IO.INIWrite(ralmetec.sPathApp & "\lic.ini", "scanner", SNO(0), SNO(1))
                     End If
 
                 Loop While Not strLine Is Nothing
@@ -165,13 +165,13 @@ Public Class frmLicScanner
         Dim ScannerSns As New List(Of scannerSNOs)
         Dim li As ListViewItem
         Dim SNO As scannerSNOs
-        ScannerSns = RalmetecV5.Allg.getScannerLicences()
+        ScannerSns = New cReg().getScannerLicences()
         ' The list is cleared before the Nothing check, so a missing result leaves it empty.
         ListView.Items.Clear()
 
         If ScannerSns IsNot Nothing Then
             For Each SNO In ScannerSns
-                li = New ListViewItem(SNO.sno)
+                li = New ListViewItem(SNO.Scanner)
 
                 li.SubItems.Add(SNO.Licence)
 

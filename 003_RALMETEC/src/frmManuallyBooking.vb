@@ -140,7 +140,7 @@ Public Class frmManuallyBooking
 
                             _KeyArr(ix - 1, 0) = ctMan.Text
                         Else
-                            _KeyArr(ix - 1, 0) = Allg.FieldProperty(profile.FieldPropertyString, ix - 1, 0)
+                            _KeyArr(ix - 1, 0) = Allg.get_FieldProperty(profile.FieldPropertyString, ix - 1, 0)
 
                             If _KeyArr(ix - 1, 0).IndexOf("[lookup.") = -1 Then
                                 _KeyArr(ix - 1, 0) = "nolookup"
@@ -160,7 +160,7 @@ Public Class frmManuallyBooking
                 Else
                     For i As Integer = 0 To _KeyArr.GetUpperBound(0)
                         If _KeyArr(i, 0).IndexOf("[lookup.") <> -1 Then
-                            _KeyArr(i, 0) = Allg.LookupVariable(rs_lookup, _KeyArr(i, 0), _KeyArr, 0, _add_on)
+                            _KeyArr(i, 0) = Allg.get_LookupVariable(rs_lookup, _KeyArr(i, 0), _KeyArr, 0, _add_on)
                             ' Only the first resolved lookup is called with _add_on True.
                             _add_on = False
                         End If
@@ -199,10 +199,10 @@ Public Class frmManuallyBooking
                 If .FieldCount >= ix Then
                     ' Property 17 decides visibility. Property 1 is used as both label and tag,
                     ' and the tag is what "[col.<tag>]" references match.
-                    If Val(FieldProperty(.FieldPropertyString, ix - 1, 17)) <> 0 Then
+                    If Val(get_FieldProperty(.FieldPropertyString, ix - 1, 17)) <> 0 Then
 
-                        lblMan.Text = FieldProperty(.FieldPropertyString, ix - 1, 1)
-                        ctMan.Tag = FieldProperty(.FieldPropertyString, ix - 1, 1)
+                        lblMan.Text = get_FieldProperty(.FieldPropertyString, ix - 1, 1)
+                        ctMan.Tag = get_FieldProperty(.FieldPropertyString, ix - 1, 1)
 
                         'Wert setzen
                         If mRow <> -1 Then
@@ -212,12 +212,12 @@ Public Class frmManuallyBooking
                         Else
                             ' A default containing "[" is an expression, not a literal, so it is
                             ' not shown as text.
-                            If FieldProperty(.FieldPropertyString, ix - 1, 0).IndexOf("[") = -1 Then
-                                ctMan.Text = FieldProperty(.FieldPropertyString, ix - 1, 0)
+                            If get_FieldProperty(.FieldPropertyString, ix - 1, 0).IndexOf("[") = -1 Then
+                                ctMan.Text = get_FieldProperty(.FieldPropertyString, ix - 1, 0)
                             End If
                         End If
 
-                        ctMan.Enabled = If(Val(FieldProperty(.FieldPropertyString, ix - 1, 16)) <> 0, True, False)
+                        ctMan.Enabled = If(Val(get_FieldProperty(.FieldPropertyString, ix - 1, 16)) <> 0, True, False)
 
                         ' When updating, the first field is always read-only.
                         If mUpdate = True And ix = 1 Then ctMan.Enabled = False
@@ -309,9 +309,9 @@ Public Class frmManuallyBooking
 
                 ' Property 18 switches the pattern check on. Property 19 holds the pattern with
                 ' pipes masked, and demaskPipe restores them before compiling.
-                If FieldProperty(profile.FieldPropertyString, ix, 18) Then
+                If get_FieldProperty(profile.FieldPropertyString, ix, 18) Then
 
-                    _Liste = FieldProperty(profile.FieldPropertyString, ix, 19)
+                    _Liste = get_FieldProperty(profile.FieldPropertyString, ix, 19)
                     _Liste = demaskPipe(_Liste)
 
 
@@ -328,8 +328,8 @@ Public Class frmManuallyBooking
                         ' The loop continues after a failure, so the message comes from the last
                         ' failing field. It stays empty unless property 25 is set.
                         retMsg = ""
-                        If CBool(FieldProperty(profile.FieldPropertyString, ix, 25)) Then
-                            retMsg = FieldProperty(profile.FieldPropertyString, ix, 26)
+                        If CBool(get_FieldProperty(profile.FieldPropertyString, ix, 25)) Then
+                            retMsg = get_FieldProperty(profile.FieldPropertyString, ix, 26)
 
                         End If
 
@@ -355,7 +355,7 @@ Public Class frmManuallyBooking
                     ' Each visible field is appended to any existing barcode as its property 0
                     ' followed by "={text/}". For example, property 0 "K" and text "12" give
                     ' "K={12/}".
-                    mBarcode &= FieldProperty(profile.FieldPropertyString, ix - 1, 0)
+                    mBarcode &= get_FieldProperty(profile.FieldPropertyString, ix - 1, 0)
                     mBarcode &= "=" & "{" & ctr.Text & "/}"
                 Else
                     If mDatensatz IsNot Nothing AndAlso mDatensatz.Rows.Count >= mRow + 1 Then

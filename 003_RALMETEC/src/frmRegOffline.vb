@@ -59,7 +59,7 @@ Public Class frmRegOffline
     Private Function writeLicence() As Boolean
         Dim li = objReg.getLicFromFsc(FSC_TextBox.Text, _Sno, Company_TextBox.Text, City_TextBox.Text)
         If li Is Nothing Then
-            WELNOLIN_ALLG_WIN.WELNOLIN_WIN.Windows.Forms.Message_Box(translate.GetString("Err_Liz1"), MsgBoxStyle.Critical, "Meldung", "", "", False)
+            IWR_ALLG_WIN.IWR_WIN.Windows.Forms.Message_Box(translate.GetString("Err_Liz1"), MsgBoxStyle.Critical, "Meldung", "", "", False)
         Else
             Dim Licences = objReg.getWorkstationLicences()
             For Each l In Licences

@@ -1,4 +1,4 @@
-Imports WELNOLIN_ALLG_WIN
+Imports IWR_ALLG_WIN
 
 ''' <summary>
 ''' Dialog showing the installed version. It closes itself when the manual check reports a newer
@@ -46,7 +46,7 @@ Public Class frmUpdateCheck
     End Sub
 
     Private Sub ChangeLog_Label_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ChangeLog_Label.LinkClicked
-        WELNOLIN_WIN.IO.ExecShell("https://www.vendor.example/wiki-und-faq/software/device-communicator/device-communicator-version-8/device-communicator-v8-changelog", "", ProcessWindowStyle.Normal)
+        IWR_WIN.IO.ExecShell("https://www.vendor.example/wiki-und-faq/software/device-communicator/device-communicator-version-8/device-communicator-v8-changelog", "", ProcessWindowStyle.Normal)
     End Sub
 
     Private Sub CheckWithStart_Checkbox_CheckedChanged(sender As Object, e As EventArgs) Handles CheckWithStart_Checkbox.CheckedChanged

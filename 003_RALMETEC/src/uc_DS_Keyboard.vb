@@ -2,7 +2,7 @@ Imports RALMETEC.RalmetecV8.Design
 Imports RALMETEC.RalmetecV8.Allg
 Imports Logging
 
-Imports WELNOLIN_ALLG_WIN.WELNOLIN_WIN.Windows.Forms
+Imports IWR_ALLG_WIN.IWR_WIN.Windows.Forms
 
 
 Partial Public Class uc_DS_Keyboard

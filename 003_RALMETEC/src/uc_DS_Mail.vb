@@ -131,14 +131,14 @@ Public Class uc_DS_Mail
     Private Sub miInsertVariable_Click(sender As Object, e As EventArgs) Handles miInsertVariable.Click
         ' Only txtSubject has this menu, so SourceControl is that box. A non-TextBox using the
         ' menu would make the cast throw.
-        Call RALMETEC.RalmetecV8.Allg.insert_Variable(CType(Me.ContextMenuStrip1.SourceControl, TextBox))
+        Call Global.RALMETEC.RalmetecV8.Allg.insert_Variable(CType(Me.ContextMenuStrip1.SourceControl, TextBox))
     End Sub
 
     Private Sub cmdV1_Click(sender As Object, e As EventArgs) Handles cmdV1.Click
-        Me.txtSubject = RALMETEC.RalmetecV8.Allg.insert_Variable(Me.txtSubject)
+        Me.txtSubject = Global.RALMETEC.RalmetecV8.Allg.insert_Variable(Me.txtSubject)
     End Sub
 
     Private Sub cmdV2_Click(sender As Object, e As EventArgs) Handles cmdV2.Click
-        Me.txtBody = RALMETEC.RalmetecV8.Allg.insert_Variable(Me.txtBody)
+        Me.txtBody = Global.RALMETEC.RalmetecV8.Allg.insert_Variable(Me.txtBody)
     End Sub
 End Class

@@ -1,8 +1,8 @@
 Imports System.Timers
 Imports Logging
 Imports System.ServiceProcess
-Imports WELNOLIN_ALLG_WIN
-Imports WELNOLIN_ALLG_WIN.WELNOLIN_WIN.Windows.Forms
+Imports IWR_ALLG_WIN
+Imports IWR_ALLG_WIN.IWR_WIN.Windows.Forms
 Imports RALMETEC.RalmetecV8.Allg
 ''' <summary>
 ''' Wizard page that loads the poll settings from ralmetec, validates them and writes them back.

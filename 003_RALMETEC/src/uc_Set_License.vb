@@ -1,6 +1,6 @@
 Imports RALMETEC.LicServiceRef
-Imports WELNOLIN_ALLG_WIN.WELNOLIN_WIN
-Imports WELNOLIN_ALLG_WIN.WELNOLIN_WIN.Windows.Forms
+Imports IWR_ALLG_WIN.IWR_WIN
+Imports IWR_ALLG_WIN.IWR_WIN.Windows.Forms
 Imports Logging
 ''' <summary>
 ''' This is the wizard page for licences. It shows scanner or workstation licences depending on

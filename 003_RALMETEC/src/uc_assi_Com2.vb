@@ -77,7 +77,7 @@ Public Class uc_assi_Com2
             Try
                 Dim sInifile As String = ralmetec.sPathMyDoc & "\tmp\" & scDevice.sScannerModel & ".ini"
                 scDevice.sPort = IWR_ALLG_WIN.IWR_WIN.IO.INIRead(sInifile, "SCANNER", "PORT", "1")
-                scDevice.sPort = _Scanner.ScannerPort
+                scDevice.sPort = _Scanner.get_ScannerPort
             Catch ex As Exception
                 '*** readerror: will be ignored, cause no configfile is essential at this point
             End Try
@@ -200,7 +200,7 @@ Public Class uc_assi_Com2
             ' A detected port that matches a list entry is stored in sPort through
             ' SelectedIndexChanged. On failure the exception message is used as a translation
             ' key and shown in Label2.
-            cboPorts.SelectedItem = _Scanner.ScannerPort
+            cboPorts.SelectedItem = _Scanner.get_ScannerPort
         Catch ex As Exception
             Label2.Text = translate.GetString(ex.Message)
         End Try

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Threading
-Imports WELNOLIN_ALLG_WIN
+Imports IWR_ALLG_WIN
 Imports Logging
 
 ''' <summary>
@@ -180,23 +180,23 @@ Public Class uc_assi_Com3
                 ' The extra comma means the last key=value pair also ends with the "," delimiter
                 ' used by the lookups below.
                 sParam = sParam & ","
-                Me.cboBits.Text = WELNOLIN_WIN.Text.WertAusString(sParam, "databits=", ",", False, "")
+                Me.cboBits.Text = IWR_WIN.Text.WertAusString(sParam, "databits=", ",", False, "")
                 ' Only the exact text "true", as written by set_Param, checks the box. Anything
                 ' else leaves it unchecked.
-                Me.chkDTR.Checked = (WELNOLIN_WIN.Text.WertAusString(sParam, "dtr=", ",", False, "") = "true")
-                Me.chkRTS.Checked = (WELNOLIN_WIN.Text.WertAusString(sParam, "rts=", ",", False, "") = "true")
-                Me.txtBuffer.Text = WELNOLIN_WIN.Text.WertAusString(sParam, "buffer=", ",", False, "")
+                Me.chkDTR.Checked = (IWR_WIN.Text.WertAusString(sParam, "dtr=", ",", False, "") = "true")
+                Me.chkRTS.Checked = (IWR_WIN.Text.WertAusString(sParam, "rts=", ",", False, "") = "true")
+                Me.txtBuffer.Text = IWR_WIN.Text.WertAusString(sParam, "buffer=", ",", False, "")
                 ' Val gives 0 for empty or non-numeric text, so "" or "abc" becomes 4096.
                 If Val(Me.txtBuffer.Text) = 0 Then
                     Me.txtBuffer.Text = "4096"
                 End If
-                Me.txtTimeOut.Text = WELNOLIN_WIN.Text.WertAusString(sParam, "timeout=", ",", False, "")
+                Me.txtTimeOut.Text = IWR_WIN.Text.WertAusString(sParam, "timeout=", ",", False, "")
                 If Val(Me.txtTimeOut.Text) = 0 Then
                     Me.txtTimeOut.Text = "1000"
                 End If
-                Me.cboParity.Text = WELNOLIN_WIN.Text.WertAusString(sParam, "parity=", ",", False, "")
-                Me.cboStop.Text = WELNOLIN_WIN.Text.WertAusString(sParam, "stopbits=", ",", False, "")
-                Me.cboHandShake.Text = WELNOLIN_WIN.Text.WertAusString(sParam, "handshake=", ",", False, "")
+                Me.cboParity.Text = IWR_WIN.Text.WertAusString(sParam, "parity=", ",", False, "")
+                Me.cboStop.Text = IWR_WIN.Text.WertAusString(sParam, "stopbits=", ",", False, "")
+                Me.cboHandShake.Text = IWR_WIN.Text.WertAusString(sParam, "handshake=", ",", False, "")
 
             End If
         Catch ex As Exception

@@ -9,8 +9,10 @@ Partial Friend Class MyApplication
 
             For Each sParam As String In My.Application.CommandLineArgs
 
-                ' Switches are matched case-insensitively, but this also uppercases the profile
-                ' and timeout values taken from them.
+                ' Switches are matched case-insensitively, but this also uppercases the timeout
+                ' value taken from them. The profile name keeps its case (sValue): it names a file,
+                ' and file names differ by case on Linux.
+                Dim sValue As String = sParam.Trim
                 sParam = sParam.ToUpper.Trim
 
                 If sParam = "/DEBUG" Then
@@ -18,9 +20,9 @@ Partial Friend Class MyApplication
                 End If
 
                 If sParam.StartsWith("/PROFILE=") Then
-                    modDeclarations.ralmetec.sProfile = sParam.Replace("/PROFILE=", "")
+                    modDeclarations.ralmetec.sProfile = sValue.Substring("/PROFILE=".Length)
                     ' Removes quotes left in a quoted profile value, e.g. /PROFILE="Scan A"
-                    ' becomes SCAN A.
+                    ' becomes Scan A.
                     modDeclarations.ralmetec.sProfile = modDeclarations.ralmetec.sProfile.Replace(ChrW(34), "")
                 End If
 

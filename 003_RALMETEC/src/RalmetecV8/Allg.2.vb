@@ -280,7 +280,7 @@ Partial Public Class Allg
                 Dim MailPasswordCrypt As String
 
                 MailPasswordCrypt = Global.RALMETEC.WELNOLIN.Allg.get_WertAusString(sProfileContainer.MailPassword, "crypt[", "]", False)
-                sProfileContainer.MailPassword = IWR_WIN.Allg.deCryptStringWith3Des(MailPasswordCrypt, "<3DES_KEY>")
+                sProfileContainer.MailPassword = IWR_WIN.Allg.deCryptStringWith3Des(MailPasswordCrypt, "RALMETEC")
             End If
 
             sProfileContainer.MailSender = IWR_WIN.IO.INIRead(sProfileFullname, "export_mail", "sender", "")
@@ -310,7 +310,7 @@ Partial Public Class Allg
                 Dim FtpPasswordCrypt As String
 
                 FtpPasswordCrypt = Global.RALMETEC.WELNOLIN.Allg.get_WertAusString(sProfileContainer.FtpPassword, "crypt[", "]", False)
-                sProfileContainer.FtpPassword = IWR_WIN.Allg.deCryptStringWith3Des(FtpPasswordCrypt, "<3DES_KEY>")
+                sProfileContainer.FtpPassword = IWR_WIN.Allg.deCryptStringWith3Des(FtpPasswordCrypt, "RALMETEC")
             End If
 
             sProfileContainer.WebEnabled = IWR_WIN.IO.INIRead(sProfileFullname, "export_web", "enabled", "0") '==1
@@ -380,7 +380,7 @@ Partial Public Class Allg
             If sProfileContainer.dbPassword.StartsWith("crypt[") Then
                 Dim dbPassWordCrypt As String
                 dbPassWordCrypt = Global.RALMETEC.WELNOLIN.Allg.get_WertAusString(sProfileContainer.dbPassword, "crypt[", "]", False)
-                sProfileContainer.dbPassword = IWR_WIN.Allg.deCryptStringWith3Des(dbPassWordCrypt, "<3DES_KEY>")
+                sProfileContainer.dbPassword = IWR_WIN.Allg.deCryptStringWith3Des(dbPassWordCrypt, "RALMETEC")
             End If
 
             sProfileContainer.dbAuth = IWR_WIN.IO.INIRead(sProfileFullname, "export_db", "authentification", "")
@@ -402,7 +402,7 @@ Partial Public Class Allg
                 Dim lkPassWordCrypt As String
 
                 lkPassWordCrypt = Global.RALMETEC.WELNOLIN.Allg.get_WertAusString(sProfileContainer.lkPassword, "crypt[", "]", False)
-                sProfileContainer.lkPassword = IWR_WIN.Allg.deCryptStringWith3Des(lkPassWordCrypt, "<3DES_KEY>")
+                sProfileContainer.lkPassword = IWR_WIN.Allg.deCryptStringWith3Des(lkPassWordCrypt, "RALMETEC")
             End If
 
             sProfileContainer.lkAuth = IWR_WIN.IO.INIRead(sProfileFullname, "lookup", "authentification", "")
@@ -630,7 +630,7 @@ Partial Public Class Allg
                 Dim cloudConnectionStringCrypt As String
 
                 cloudConnectionStringCrypt = Global.RALMETEC.WELNOLIN.Allg.get_WertAusString(sProfileContainer.cloudConnectionString, "crypt[", "]", False)
-                sProfileContainer.cloudConnectionString = IWR_WIN.Allg.deCryptStringWith3Des(cloudConnectionStringCrypt, "<3DES_KEY>")
+                sProfileContainer.cloudConnectionString = IWR_WIN.Allg.deCryptStringWith3Des(cloudConnectionStringCrypt, "RALMETEC")
             End If
             sProfileContainer.cloudContainer = IWR_WIN.IO.INIRead(sProfileFullname, "identcloud", "container", "myContainer")
             sProfileContainer.cloudBlobPath = IWR_WIN.IO.INIRead(sProfileFullname, "identcloud", "blobpath", "")
@@ -660,12 +660,15 @@ Labels:
                 ' only for the main profile.
                 profile_last = profile.Clone()
                 'called if current profile changes to save the last choosen profile
-                Dim newFile As String = Path.GetDirectoryName(sProfileFullname).ToLower & "\"
+                Dim newFile As String = Path.GetFullPath(Path.GetDirectoryName(sProfileFullname) & "\").ToLower
                 ' Both sides are lower-cased, so a folder that differs only in letter case counts
                 ' as the profile folder and is not copied. newFile gets a trailing backslash, so
                 ' this match also needs sPathProfile to end with one. Example: "D:\Ext\Lager.ini"
                 ' with sPathProfile "C:\Profiles\" is copied to "C:\Profiles\Lager.ini".
-                If newFile <> ralmetec.sPathProfile.ToLower Then
+                ' GetFullPath writes both sides with the system's separators, so a profile folder
+                ' written with mixed ones is still seen as the same folder (a copy onto itself
+                ' empties the file under Mono).
+                If newFile <> Path.GetFullPath(ralmetec.sPathProfile).ToLower Then
                     ' The overwrite flag replaces any existing profile of the same name in the
                     ' profile folder. An exception here leaves the function after ralmetec.sProfile and
                     ' profile_last have already been set.

@@ -266,9 +266,9 @@ Partial Public Class Allg
 		Dim sLine As String
 		Dim iCountCols As Integer = -1
 		Dim iCountRows As Integer = -1
-		Dim objReader As IO.StreamReader
+		Dim objReader As System.IO.StreamReader
 		Try
-			objReader = New IO.StreamReader(sFile, System.Text.Encoding.Default)
+			objReader = New System.IO.StreamReader(sFile, System.Text.Encoding.Default)
 			sLine = objReader.ReadLine
 			objReader.Close()
 			If sLine IsNot Nothing Then
@@ -283,7 +283,7 @@ Partial Public Class Allg
 				ReDim Preserve s2DArray(iCountCols - 1, iCountRows)
 
 				' Daten einlesen
-				objReader = New IO.StreamReader(sFile, System.Text.Encoding.Default)
+				objReader = New System.IO.StreamReader(sFile, System.Text.Encoding.Default)
 				Do
 					sLine = objReader.ReadLine
 					If sLine IsNot Nothing Then

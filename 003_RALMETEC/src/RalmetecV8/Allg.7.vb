@@ -184,7 +184,7 @@ Partial Public Class Allg
             Dim _fieldName As String = IWR_WIN.Text.WertAusString(_var, "[col.", "]", False, "").ToLower
 
             For i As Integer = 0 To (profile.FieldCount - 1)
-                If Allg.get_FieldProperty(profile.FieldPropertyString, i, FeldProperty.TITEL).ToLower = _fieldName Then
+                If Allg.get_FieldProperty(profile.FieldPropertyString, i, FeldProperty.Header).ToLower = _fieldName Then
                     _var = sArr(i, iRow)
                     'translate value
                     _var = ExtractField(_var, i, iRow)
@@ -206,13 +206,13 @@ Partial Public Class Allg
         Dim sEnde As String
 
         Try
-            s = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.EXTRACT)
+            s = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringEnabled)
             Select Case s
                 Case "-1"
                     'Position und Länge
                     'Feldreferenz
-                    iStart = Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.POS))
-                    iLen = Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.L))
+                    iStart = Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringStartPos))
+                    iLen = Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringLen))
                     If iLen = 0 Then iLen = sValue.Length
 
                     'first get out the part
@@ -233,8 +233,8 @@ Partial Public Class Allg
                     'soll Kennung werden
 
                     'Feldreferenz
-                    sStart = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.POS)
-                    sEnde = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.L)
+                    sStart = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringStartPos)
+                    sEnde = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringLen)
                     ' With no end marker, a sentinel is appended so the extraction runs to the end
                     ' of the text.
                     If sEnde = String.Empty Then
@@ -248,9 +248,9 @@ Partial Public Class Allg
                     Dim iPosTab As Integer
                     Dim TabArr() As String
                     'Tab
-                    iPosTab = Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.POS)) - 1
+                    iPosTab = Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringStartPos)) - 1
 
-                    sEnde = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.L)
+                    sEnde = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.SubStringLen)
                     TabArr = sValue.Split(CType(sEnde, Char))
                     sValue = TabArr(iPosTab)
             End Select
@@ -370,16 +370,16 @@ Partial Public Class Allg
         Try
             ' A pattern that Val reads as 0 turns formatting off, and the value is returned
             ' untouched.
-            If Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.FortmatierungsMuster)) <> 0 Then 'Formatierungs
-                Dim s As String = IIf(CBool(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.ZahlenFeld_noLeadingZeros)), "-", "").ToString & CType(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.ZahlenFeld_Formatierung), String)
+            If Val(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.FormatEnabled)) <> 0 Then 'Formatierungs
+                Dim s As String = IIf(CBool(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.FormatLeftAlign)), "-", "").ToString & CType(Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.FormatFix), String)
                 ' This builds a composite format "{0,align:pattern}". With noLeadingZeros set, the
                 ' alignment is negative, which left-aligns. For example, "8" and "000" give
                 ' "{0,-8:000}".
-                s = "{0," & s & ":" & Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.Datum_Format) & "}"
+                s = "{0," & s & ":" & Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.FormatString) & "}"
 
                 Dim iTypeWarenIdent As Integer = 0
 
-                Dim _wertDatum As String = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.Datum_Format)
+                Dim _wertDatum As String = Allg.get_FieldProperty(profile.FieldPropertyString, actCol, FeldProperty.FormatString)
 
                 ' Wenn 1 dann handelt es sich um den Typ WarenIdent, bei dem nach dem Komma dezimalstellen
                 ' angegeben werden, die dann als Kommastellen in den aktuellen Steller eingehen

@@ -50,7 +50,7 @@ Namespace RalmetecV8
                     .sActWebShopUser = appData.pWebshopUser
                     .sActWebShopPWord = appData.pWebshopPassword
                     If .sActWebShopPWord.StartsWith("crypt[") Then
-                        Dim sCrypt As String = IWR.Allg.get_WertAusString(.sActWebShopPWord, "crypt[", "]", False)
+                        Dim sCrypt As String = IWR_WIN.Text.get_WertAusString(.sActWebShopPWord, "crypt[", "]", False)
                         .sActWebShopPWord = IWR_WIN.Allg.deCryptStringWith3Des(sCrypt, "RALMETEC")
                     End If
 
