@@ -166,7 +166,8 @@ Public Class DBConnection
         ElseIf typ Is GetType(Integer) Then
             Return DbType.Int32
         ElseIf typ Is GetType(Date) Then
-            Return DbType.Date
+            ' VB's Date is DateTime: DbType.Date would drop the time of day.
+            Return DbType.DateTime
         ElseIf typ Is GetType(DateTime) Then
             Return DbType.DateTime
         End If
@@ -442,14 +443,16 @@ Public Class DBConnection
 
                         'replace the highest placeholders first, so "?1" does not hit "?10"
                         For o As Integer = sDatensatz.Columns.Count - 1 To 0 Step -1
-                            If Not sDatensatz.Rows.Item(i).Item(o) Is Nothing Then
+                            If Not IsDBNull(sDatensatz.Rows.Item(i).Item(o)) Then
                                 Dim sWert As String = CStr(sDatensatz.Rows.Item(i).Item(o))
                                 If connectionParams.SQLDelmiter = "'" Then
                                     sWert = Replace(sWert, "'", "''")
                                 End If
                                 stmt.Replace("?" & o, sWert)
                             Else
-                                stmt.Replace("?" & o, "NULL")
+                                'an empty cell is NULL, without the delimiters around its placeholder
+                                Dim sDelim As String = getSQLDelimiter(sDatensatz.Columns(o).DataType, connectionParams)
+                                stmt.Replace(sDelim & "?" & o & sDelim, "NULL")
                             End If
                         Next
 

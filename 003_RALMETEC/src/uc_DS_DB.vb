@@ -192,7 +192,7 @@ Public Class uc_DS_DB
         ' entry sits at index 0 of the resource list.
         If conParam.NeedsIntergratedSecurity = True Then cboAuth.SelectedIndex = 0 'Windows
 
-        If cboDB.SelectedText = "Excel" Then txtTable.Text = "[Tabelle1$]"
+        If cboDB.Text = "Excel" Then txtTable.Text = "[Tabelle1$]"
 
     End Sub
 
