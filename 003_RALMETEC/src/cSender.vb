@@ -480,7 +480,7 @@ Public Class cSender
 
                     If DtDelete.Rows.Count > 0 Then
                         _ViewRefresh.SetLog(String.Format(translate.GetString("fMain_Log7"), profileNext.sProfileName))
-                        bret = send_toDatenziele(profileNext, DtDelete, Dt.Rows.Count, webAddOn)
+                        bret = send_toDatenziele(profileNext, DtDelete, Dt.Rows.Count, webAddOn) And bret
                     End If
                     DtUse = copy_Datatable(Dt2)
                 End If
@@ -492,9 +492,12 @@ Public Class cSender
                     _ViewRefresh.SetLog(translate.GetString("fMain_Log8"))
                     ' Rows that no slot has taken are sent with the module-level profile, not with
                     ' _Profile.
-                    bret = send_toDatenziele(profile, DtUse, Dt.Rows.Count, webAddOn)
+                    bret = send_toDatenziele(profile, DtUse, Dt.Rows.Count, webAddOn) And bret
                 End If
             End If
+            ' Each send above showed only its own copies of the rows: the list shows all rows again.
+            getSentTable(Dt, If(bret, CheckColumnImage.RowWasSent, CheckColumnImage.RowWithError))
+            _ViewRefresh.SetRowIcons(Dt)
         End If
         _ViewRefresh.SetLog(translate.GetString("fMain_Log9"))
         logger.DebugFormat("{0}:{1}: {2}", Me.GetType(), System.Reflection.MethodBase.GetCurrentMethod(), "main_datasend END")
@@ -564,8 +567,8 @@ Public Class cSender
             End If
 
             ' getSentTable writes into actDt itself, so every row not flagged RowWithErrornotSent
-            ' is marked RowWasSent before any target runs. A target that fails later does not undo
-            ' that mark; it only means SetRowIcons is skipped.
+            ' is marked RowWasSent before any target runs; a target that fails later turns the mark
+            ' into RowWithError below.
             actDt = getSentTable(actDt)
 
             ' The targets get a copy without the rows flagged RowWithErrornotSent and without the
@@ -623,16 +626,15 @@ Public Class cSender
                 bret = send_toIdentCloud(actProfile, actDTWithoutErrors)
             End If
 
-            If bret Then
-                ' Icons are refreshed only when every enabled target has succeeded.
-                _ViewRefresh.SetRowIcons(actDt)
-            End If
-
         Catch ex As Exception
             errorLogger.Error(translate.GetString("Err_DataSend1"), ex)
             exManager.handleException(translate.GetString("Err_DataSend1"), translate.GetString("Err_DataSend2"), translate.GetString("Err_DataSend3"), ex)
             bret = False
         End Try
+
+        ' After a failed target the rows marked sent above show an error instead.
+        If Not bret Then getSentTable(actDt, CheckColumnImage.RowWithError)
+        _ViewRefresh.SetRowIcons(actDt)
 
         _ViewRefresh.SetLog(translate.GetString("fMain_SendTo10"))
         _ViewRefresh.pBar_ActValue = _ViewRefresh.pBar_MaxValue
@@ -664,12 +666,12 @@ Public Class cSender
         Return dtWithoutErrors
     End Function
 
-    Private Function getSentTable(ByVal dt As DataTable) As DataTable
+    Private Function getSentTable(ByVal dt As DataTable, Optional ByVal eMark As CheckColumnImage = CheckColumnImage.RowWasSent) As DataTable
         Dim actDt As DataTable = dt
 
         For Each row As DataRow In actDt.Rows
             If row(actDt.Columns.Count - 1) <> CheckColumnImage.RowWithErrornotSent.GetHashCode().ToString Then
-                row(actDt.Columns.Count - 1) = CheckColumnImage.RowWasSent.GetHashCode().ToString
+                row(actDt.Columns.Count - 1) = eMark.GetHashCode().ToString
             End If
         Next
 
@@ -851,7 +853,7 @@ Public Class cSender
     ''' <remarks></remarks>
     Private Function send_toFile(ByVal actProfile As profile_structure, ByVal actDt As DataTable) As Boolean
         Dim exManager As HandledExceptionManager = HandlerManager.getHandledExceptionManager()
-        Dim bret As Boolean
+        Dim bret As Boolean = True
         Dim wb As New HourGlass
 
         wb.Enabled = True
@@ -923,7 +925,7 @@ Public Class cSender
                     End If
                 Next
                 'Senden der ARt DS
-                If actDtArt.Rows.Count > 0 Then bret = send_toFile_rows(actProfile, actDtArt)
+                If actDtArt.Rows.Count > 0 Then bret = send_toFile_rows(actProfile, actDtArt) And bret
                 'Kopieren des Other Datatable(auch bei leerem DT leer!) dann später evt. neuer versand
                 actDt = copy_Datatable(actDtOther)
             Loop
@@ -1004,7 +1006,7 @@ Public Class cSender
     ''' <remarks></remarks>
     Private Function send_toExcel(ByVal actProfile As profile_structure, ByVal actDt As DataTable) As Boolean
         Dim exManager As HandledExceptionManager = HandlerManager.getHandledExceptionManager()
-        Dim bret As Boolean
+        Dim bret As Boolean = True
         Dim wb As New HourGlass
 
         wb.Enabled = True
@@ -1062,7 +1064,7 @@ Public Class cSender
                     End If
                 Next
                 'Senden der ARt DS
-                If actDtArt.Rows.Count > 0 Then bret = send_toExcel_rows(actProfile, actDtArt)
+                If actDtArt.Rows.Count > 0 Then bret = send_toExcel_rows(actProfile, actDtArt) And bret
                 'Kopieren des Other Datatable(auch bei leerem DT leer!) dann später evt. neuer versand
                 actDt = copy_Datatable(actDtOther)
 
@@ -1190,17 +1192,17 @@ Public Class cSender
                     End If
                 Else ' aka JSON Request
 
-                    webReq.FinallyUrl = replace_Variable(ralmetec.act_dtScans, actProfile.webReqFreeUrl, 0)
-                    requestText = replace_Variable(ralmetec.act_dtScans, actProfile.webReqFreeHeader, 0)
+                    webReq.FinallyUrl = replace_Variable(actDt, actProfile.webReqFreeUrl, 0)
+                    requestText = replace_Variable(actDt, actProfile.webReqFreeHeader, 0)
                     If actDt IsNot Nothing Then
                         For i As Integer = 0 To actDt.Rows.Count - 1
                             ' The body template is repeated once per row between header and
                             ' footer, with nothing added in between. Separators such as commas
                             ' between JSON items must be part of the templates.
-                            requestText &= replace_Variable(ralmetec.act_dtScans, actProfile.webReqFreeBody, i)
+                            requestText &= replace_Variable(actDt, actProfile.webReqFreeBody, i)
                         Next
                     End If
-                    requestText &= replace_Variable(ralmetec.act_dtScans, actProfile.webReqFreeFooter, 0)
+                    requestText &= replace_Variable(actDt, actProfile.webReqFreeFooter, 0)
 
                 End If
 
@@ -1251,11 +1253,11 @@ Public Class cSender
                 actAddOn.WebShopUrl = replace_Variable(actDt, actAddOn.WebShopUrl, 0)
                 actAddOn.StartBrowser = actProfile.WebBrowserStart
 
-                Dim headerParams As String = replace_Variable(ralmetec.act_dtScans, actAddOn.MainParams, 0)
+                Dim headerParams As String = replace_Variable(actDt, actAddOn.MainParams, 0)
                 Dim bodyParams As New List(Of String)
                 If actDt IsNot Nothing Then
                     For i As Integer = 0 To actDt.Rows.Count - 1
-                        bodyParams.Add(replace_Variable(ralmetec.act_dtScans, actAddOn.ItemParams, i))
+                        bodyParams.Add(replace_Variable(actDt, actAddOn.ItemParams, i))
                     Next
                 End If
 
@@ -1326,7 +1328,7 @@ Public Class cSender
                         ftp.pSSL = actProfile.FtpSSL
                         ftp.pSFTP = actProfile.FtpSFTP
                         ftp.pModusAktiv = Not actProfile.FtpPassiv
-                        ftp.pBinaer = actProfile.FtpAscii
+                        ftp.pBinaer = Not actProfile.FtpAscii
                         If Not String.IsNullOrEmpty(actProfile.FtpUser) Then
                             ftp.pBenutzername = actProfile.FtpUser
                         End If

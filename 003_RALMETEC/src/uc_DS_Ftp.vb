@@ -95,7 +95,7 @@ Public Class uc_DS_Ftp
                 If String.IsNullOrEmpty(txtPassword.Text) = False Then
                     ftp.pPasswort = txtPassword.Text
                 End If
-                ftp.pBinaer = chkAscii.Checked
+                ftp.pBinaer = Not chkAscii.Checked
                 ' The checkbox means passive, but the client takes the opposite flag, so checked
                 ' passive sends False to pModusAktiv.
                 ftp.pModusAktiv = Not chkPassiv.Checked

@@ -109,7 +109,9 @@ namespace cDS_Mail
 					string seDatei = sPfad ?? "";
 					if (seDatei != "" && !seDatei.EndsWith("\\"))
 						seDatei += "\\";
-					Attachment anhang = new Attachment(seDatei + sDateiname);
+					// Opened sharing writes: Mono's MailMessage.Dispose leaves its attachments open, and the
+					// file sink could not write the file again on the next send until a collection ran.
+					Attachment anhang = new Attachment(File.Open(seDatei + sDateiname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), sDateiname);
 					anhang.Name = sDateiname;
 					mail.Attachments.Add(anhang);
 				}
