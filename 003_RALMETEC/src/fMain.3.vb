@@ -274,7 +274,13 @@ Partial Public Class fMain
         End If
     End Sub
 
+    ' Mono raises Load again each time the window's handle is made anew (Minimize_Screen sets
+    ' ShowInTaskbar); the start runs once.
+    Private bLoaded As Boolean = False
+
     Private Sub fMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If bLoaded Then Exit Sub
+        bLoaded = True
 
         Try
 

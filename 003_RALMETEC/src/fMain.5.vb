@@ -241,6 +241,9 @@ Partial Public Class fMain
         Dim tmpBaud As String = scDevice.sPortBaud
         Dim tmpSuffix As String = scDevice.sPortSuffix
         Dim tmpParameter As String = scDevice.sPortParameter
+        ' The polling kind of a running polling (or of /STARTMODE=FILEPOLLING at the start), which
+        ' readConfigProfile overwrites with the stored one.
+        Dim tmpPollFile As Boolean = ralmetec.bPollFileStarted
 
         Try
             Dim netBusiness As Boolean = False
@@ -316,6 +319,7 @@ Partial Public Class fMain
                     ' restarts.
                     ralmetec.sPollPath = profile.ImportPath
                     ralmetec.sPollFile = profile.ImportFile
+                    ralmetec.bPollFileStarted = tmpPollFile
 
                     startStoppPoll(True)
                 End If

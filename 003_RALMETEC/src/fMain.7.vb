@@ -58,6 +58,15 @@ Partial Public Class fMain
         logger.ErrorFormat("{0}:{1}: {2}", Me.GetType(), MethodBase.GetCurrentMethod(), "Error in Sub New (OnThreadException):" & e.Exception.Message)
     End Sub
 
+    ''' <summary>
+    ''' Mono's Form calls this when the window closes and validates every child, also the hidden
+    ''' configuration panels that were never opened (their Validated handlers write their empty
+    ''' controls into the profile or fail). As on Windows, only what the user sees is validated.
+    ''' </summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return ValidateChildren(ValidationConstraints.Visible)
+    End Function
+
 
 #Region "Knöpfe"
 
