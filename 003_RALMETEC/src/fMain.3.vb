@@ -386,7 +386,8 @@ Partial Public Class fMain
                 Call init_Controls()
 
                 mnVExtended.Checked = (profile.viewSkin = "ext")
-                Me.Size = appConf.pFormSize
+                ' No size is saved before the first close (0, 0), as fMain.2 checks too.
+                If Not appConf.pFormSize.IsEmpty Then Me.Size = appConf.pFormSize
 
             Case "tpConfig"
 

@@ -224,11 +224,12 @@ Partial Public Class fMain
                         Dim dirInfo As DirectoryInfo
                         Dim filesInDir As FileInfo()
 
-                        ' Choose is 1-based: pass 1 collects "profiles", pass 2 collects
+                        ' Choose is 1-based: pass 1 collects "Profiles", pass 2 collects
                         ' "reports". Entries keep that folder name, so importing into sPathApp
-                        ' puts them back in the same subfolders.
+                        ' puts them back in the same subfolders. "Profiles" is spelt as sPathProfile
+                        ' spells it, since file names differ by case on Linux.
                         For i As Integer = 1 To 2
-                            sDoc = Choose(i, "profiles", "reports").ToString
+                            sDoc = Choose(i, "Profiles", "reports").ToString
 
                             dirInfo = New DirectoryInfo(ralmetec.sPathApp & "\" & sDoc)
                             filesInDir = dirInfo.GetFiles

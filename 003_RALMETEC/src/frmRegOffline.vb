@@ -29,7 +29,8 @@ Public Class frmRegOffline
     Private Sub frm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             Pressed = buttonPress.ok
-            exit_form()
+            ' Enter confirms like the OK button: the licence is written before the form closes.
+            If writeLicence() Then exit_form()
         End If
 
 
@@ -59,7 +60,7 @@ Public Class frmRegOffline
     Private Function writeLicence() As Boolean
         Dim li = objReg.getLicFromFsc(FSC_TextBox.Text, _Sno, Company_TextBox.Text, City_TextBox.Text)
         If li Is Nothing Then
-            IWR_ALLG_WIN.IWR_WIN.Windows.Forms.Message_Box(translate.GetString("Err_Liz1"), MsgBoxStyle.Critical, "Meldung", "", "", False)
+            IWR_ALLG_WIN.IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("Err_Liz1"), vbCrLf), MsgBoxStyle.Critical, "Meldung", "", "", False)
         Else
             Dim Licences = objReg.getWorkstationLicences()
             For Each l In Licences

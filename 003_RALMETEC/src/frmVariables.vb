@@ -99,7 +99,7 @@ Public Class frmVariables
     End Sub
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
-        mOkPressed = True
+        mOkPressed = False
         mCancelPressed = True
         Me.Close()
     End Sub

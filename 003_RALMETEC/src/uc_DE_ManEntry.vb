@@ -223,10 +223,10 @@ Public Class uc_DE_ManEntry
             .appHID = chkHID.Checked
             .appWindowsActive = chkWindowActive.Checked
 
-            ' Column c belongs to field c-1, so this mapping holds only while every field string
-            ' before it produced a column in fill_Pos. Any field string that is empty or has no
-            ' "|" shifts every later column by one.
+            ' Column c belongs to the field whose index fill_Pos stored in the column, so a field
+            ' string that is empty or has no "|" (and so has no column) shifts no other column.
             For c As Integer = 1 To _dtColumns.Columns.Count - 1
+                Dim f As Integer = CInt(_dtColumns.Columns(c).ExtendedProperties("field"))
                 ' IIf returns an Object, and col_value receives "1" for a checked cell or "0"
                 ' otherwise. CBool needs a Boolean in the cell, and a DBNull would throw
                 ' InvalidCastException.
@@ -234,13 +234,14 @@ Public Class uc_DE_ManEntry
 
                 ' The visible pass and the enabled pass each rewrite the whole field string. The
                 ' second pass starts from the result of the first.
-                .FieldPropertyString(c - 1) = RalmetecV8.Allg.set_FieldProperty(.FieldPropertyString(c - 1), FeldProperty.Visible, col_value)
+                .FieldPropertyString(f) = RalmetecV8.Allg.set_FieldProperty(.FieldPropertyString(f), FeldProperty.Visible, col_value)
             Next
 
             For c As Integer = 1 To _dtColumns.Columns.Count - 1
+                Dim f As Integer = CInt(_dtColumns.Columns(c).ExtendedProperties("field"))
                 col_value = IIf(CBool(_dtColumns.Rows(1)(c)), 1, 0)
 
-                .FieldPropertyString(c - 1) = RalmetecV8.Allg.set_FieldProperty(.FieldPropertyString(c - 1), FeldProperty.Enabled, col_value)
+                .FieldPropertyString(f) = RalmetecV8.Allg.set_FieldProperty(.FieldPropertyString(f), FeldProperty.Enabled, col_value)
             Next
 
         End With
@@ -520,6 +521,7 @@ Public Class uc_DE_ManEntry
                         ' A DataTable rejects duplicate column names, so two fields with the same
                         ' name make Add throw DuplicateNameException.
                         col.ColumnName = vals(1) 'feldname
+                        col.ExtendedProperties("field") = i
                         _dtColumns.Columns.Add(col)
                     End If
                 End If
@@ -544,7 +546,7 @@ Public Class uc_DE_ManEntry
                     ' write_changes stores: "1" reads as True, "0" as False.
                     If vals.Length > 1 Then
                         ' Visible
-                        nrow(i + 1) = CBool(vals(17))
+                        nrow(vals(1)) = CBool(vals(17))
                     End If
                 End If
             Next
@@ -559,7 +561,7 @@ Public Class uc_DE_ManEntry
                     vals = val.Split("|"c)
 
                     If vals.Length > 1 Then
-                        nrow(i + 1) = CBool(vals(16))
+                        nrow(vals(1)) = CBool(vals(16))
                     End If
                 End If
             Next

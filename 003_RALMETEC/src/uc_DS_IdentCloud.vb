@@ -90,8 +90,14 @@ Public Class uc_DS_IdentCloud
             ' "Field=Value|Field=Value" becomes one row per pair; the separators must match those
             ' in write_changes.
             metaDt = GetDatatableFromString(.cloudMediaMeta, "Field,Value", "|"c, "="c)
+            ' Mono's DataGridView fails to bind while the columns size to all cells, so the
+            ' sizing is set again after binding.
+            indexGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+            metaGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             indexGridView.DataSource = indexDt
             metaGridView.DataSource = metaDt
+            indexGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
+            metaGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
 
         End With
 

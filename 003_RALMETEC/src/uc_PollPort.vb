@@ -146,8 +146,8 @@ Public Class uc_PollPort
             txtPortWait.Text = .lPollPortToPortTime.ToString
             txtInterval.Text = .lPollIntervall.ToString
 
-            txtPath.Text = profile.ImportPath
-            txtFile.Text = profile.ImportFile
+            txtPath.Text = .sPollPath
+            txtFile.Text = .sPollFile
 
         End With
 

@@ -364,7 +364,7 @@ Public Class uc_ScanTest
 
         cboPorts.Text = scDevice.sPort
         If Not scDevice.sPort Is Nothing Then
-            If cboPorts.SelectedItem IsNot Nothing And cboPorts.Items.Count > 0 Then
+            If cboPorts.SelectedItem Is Nothing And cboPorts.Items.Count > 0 Then
                 cboPorts.Text = cboPorts.Items(0).ToString
             End If
         End If

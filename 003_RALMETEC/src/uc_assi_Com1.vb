@@ -60,7 +60,7 @@ Public Class uc_assi_Com1
         DevicesListView.Items(3).Tag = "CLAB"
         DevicesListView.Items(4).Tag = "OPN2002"
         DevicesListView.Items(5).Tag = "OPNLAN"
-        DevicesListView.Items(6).Tag = "SMARTSCANNY"
+        DevicesListView.Items(6).Tag = "SMARTSCANNDY"
         DevicesListView.Items(7).Tag = "PELNERO"
         DevicesListView.Items(8).Tag = "CS3000"
         DevicesListView.Items(9).Tag = "CS4070"

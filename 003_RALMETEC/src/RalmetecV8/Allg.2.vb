@@ -254,7 +254,7 @@ Partial Public Class Allg
 
             sProfileContainer.KeyboardEnabled = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "enabled", "0")
             sProfileContainer.KeyboardApplication = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "application", "")
-            sProfileContainer.KeyboardAction = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "action", "None")
+            sProfileContainer.KeyboardAction = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "action", "NONE")
             sProfileContainer.KeyboardWaitSec = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "waitsec", "0")
             sProfileContainer.KeyboardFields = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "keyboard_fields", "")
             sProfileContainer.KeyboardHeader = IWR_WIN.IO.INIRead(sProfileFullname, "export_keyboard", "keyboard_header", "")

@@ -374,7 +374,7 @@ Partial Public Class Allg
 	' sonstige Funktionen
 	Public Shared Function open_AppVar() As Boolean
 		With profile
-			If Not (.appVisible1 Or .appVisible2 Or .appVisible3 Or .appVisible4 Or .appVisible5) Then Return False
+			If Not (.appVisible1 Or .appVisible2 Or .appVisible3 Or .appVisible4 Or .appVisible5 Or .appVisible6 Or .appVisible7 Or .appVisible8 Or .appVisible9 Or .appVisible10) Then Return False
 		End With
 
 		Dim _frmAppVar As New frmManuallyAppVar

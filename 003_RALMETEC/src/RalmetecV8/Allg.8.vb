@@ -171,11 +171,11 @@ Partial Public Class Allg
 
   Public Shared Sub doAction_AfterSend(ByVal actProfile As profile_structure, arr(,) As String, bSuccess As Boolean)
     Dim dt As New DataTable("Scans")
-    For i As Integer = 0 To profile.FieldCount - 1
-      dt.Columns.Add(get_FieldProperty(profile.FieldPropertyString, i, 1), GetType(String))
+    For i As Integer = 0 To actProfile.FieldCount - 1
+      dt.Columns.Add(get_FieldProperty(actProfile.FieldPropertyString, i, 1), GetType(String))
     Next
     ' arr is indexed (field, row). For example, arr(2, 4) yields 5 rows of 3 columns. The first
-    ' dimension must not exceed profile.FieldCount, or row(ii) throws.
+    ' dimension must not exceed actProfile.FieldCount, or row(ii) throws.
     For i As Integer = 0 To arr.GetUpperBound(1)
       Dim row As DataRow = dt.NewRow
       For ii As Integer = 0 To arr.GetUpperBound(0)
