@@ -31,6 +31,7 @@ fi
 
 cd "$PROG"
 export MONO_IOMAP=all
+export LANG=de_DE.UTF-8  # the program reads dates (e.g. the CE terminal's bookings) as a German PC does
 if [ -n "$DISPLAY" ]; then
     mono RALMETEC.exe "$@"
 else

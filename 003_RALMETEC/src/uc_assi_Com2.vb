@@ -191,8 +191,8 @@ Public Class uc_assi_Com2
 
     Private Sub cboPorts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPorts.SelectedIndexChanged
         ' Only a choice from the list reaches sPort; text typed into the box is not stored
-        ' here.
-        scDevice.sPort = cboPorts.SelectedItem.ToString
+        ' here. Mono also raises this with no item when a port that is not in the list is selected.
+        If cboPorts.SelectedItem IsNot Nothing Then scDevice.sPort = cboPorts.SelectedItem.ToString
     End Sub
 
     Private Sub cmdScAutoDetect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdScAutoDetect.Click

@@ -220,7 +220,9 @@ Partial Public Class CLABBARCODESCANNER
     End Function
 
     Public Function GetPortNames() As String() Implements IScanner.GetPortNames
-        Return System.IO.Ports.SerialPort.GetPortNames()
+        ' Only COMn names: the program takes the number after "COM" (Scanner.get_ScannerPort); other
+        ' systems' device names (/dev/ttyS0) give no port number, so none is detected there.
+        Return Array.FindAll(System.IO.Ports.SerialPort.GetPortNames(), Function(n) n.StartsWith("COM"))
     End Function
 
 End Class
