@@ -16,7 +16,8 @@ fi
 
 export SystemDrive="${SystemDrive:-$HOME/RALMETEC}"
 PROFILES="$SystemDrive/my Documents/Device Communicator/Profiles"
-mkdir -p "$PROFILES"
+# the installer's folders: profiles, and reports (print layouts, profile export)
+mkdir -p "$PROFILES" "$SystemDrive/my Documents/Device Communicator/reports"
 if ! ls "$PROFILES"/*.ini >/dev/null 2>&1; then
     cp "$PROG/Profiles/Default.ini" "$PROFILES/"
 fi
