@@ -85,6 +85,8 @@ Partial Class fMain
         If WindowState = FormWindowState.Minimized Then
             WindowState = FormWindowState.Normal
         End If
+        ' Under Mono the window shown again stays iconified until it is activated.
+        Me.Activate()
         Me.ResumeLayout()
     End Sub
 

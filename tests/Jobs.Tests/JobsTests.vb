@@ -224,6 +224,33 @@ Public Class JobsTests
         Assert.Equal({String.Format(T("Err_Liz1"), vbCrLf)}, seen)
     End Sub
 
+    ''' <summary>Help → manual: the PDF goes to the system's viewer (xdg-open, here a script noting its
+    ''' argument), by the path the program joins with "\".</summary>
+    <Fact>
+    Public Sub ManualOpensInTheSystemViewer()
+        Dim bin As String = Path.Combine(_dir, "bin"), seen As String = Path.Combine(_dir, "seen.txt")
+        Directory.CreateDirectory(bin)
+        Directory.CreateDirectory(Path.Combine(_dir, "doc"))
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & seen & "'" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        File.WriteAllText(Path.Combine(_dir, "doc", "manual.pdf"), "%PDF-1.0")
+        Dim r As ralmetec_structure = Ral : r.helpLink = _dir & "\doc\manual.pdf" : Ral = r
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Try
+            Using main As fMain = NewMain()
+                Invoke(main, "mnHManual_Click", Nothing, EventArgs.Empty)
+            End Using
+            For i As Integer = 1 To 100
+                If File.Exists(seen) AndAlso File.ReadAllText(seen) <> "" Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
+        Assert.Equal(Path.Combine(_dir, "doc", "manual.pdf"), File.ReadAllText(seen).Trim())
+    End Sub
+
 #Region "Helpers"
     Private Shared Property Ral As ralmetec_structure
         Get

@@ -197,7 +197,17 @@ Public Class Allg
             prcss.StartInfo.Arguments = cmdLine
             prcss.StartInfo.WindowStyle = Windowsstyle
 
-            prcss.Start()
+            Try
+                prcss.Start()
+            Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix AndAlso cmdLine = ""
+                ' Mono's shell execute opens no document, folder, web or mail address; on Unix xdg-open
+                ' gets them (a local path with "/" for the "\" it is joined with; a missing one still fails).
+                Dim sTarget As String = If(exeName.StartsWith("/"), exeName.Replace("\", "/"), exeName)
+                If sTarget.StartsWith("/") AndAlso Not File.Exists(sTarget) AndAlso Not Directory.Exists(sTarget) Then Throw
+                prcss.StartInfo.FileName = "xdg-open"
+                prcss.StartInfo.Arguments = """" & sTarget & """"
+                prcss.Start()
+            End Try
             If waitForExit Then
                 ' Blocks the calling thread, including the UI thread, until the started process
                 ' ends.
