@@ -164,7 +164,7 @@ namespace Opticon
             lock (sync)
             {
                 if (!IsOpen) return COMMUNICATIONS_ERROR;
-                Put("clockoffset", Math.Round((aTime - DateTime.Now).TotalSeconds).ToString(CultureInfo.InvariantCulture));
+                Put("clockoffset", (aTime - DateTime.Now).TotalSeconds.ToString("R", CultureInfo.InvariantCulture));
                 return STATUS_OK;
             }
         }
