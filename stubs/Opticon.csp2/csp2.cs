@@ -154,7 +154,7 @@ namespace Opticon
             {
                 if (!IsOpen) return COMMUNICATIONS_ERROR;
                 string offset = Value(Lines(port), "clockoffset");
-                aTime = DateTime.Now.AddSeconds(offset == null ? 0 : double.Parse(offset, CultureInfo.InvariantCulture));
+                aTime = DateTime.Now.AddTicks(offset == null ? 0 : (long)(decimal.Parse(offset, CultureInfo.InvariantCulture) * TimeSpan.TicksPerSecond));
                 return STATUS_OK;
             }
         }
@@ -164,7 +164,7 @@ namespace Opticon
             lock (sync)
             {
                 if (!IsOpen) return COMMUNICATIONS_ERROR;
-                Put("clockoffset", (aTime - DateTime.Now).TotalSeconds.ToString("R", CultureInfo.InvariantCulture));
+                Put("clockoffset", ((decimal)(aTime - DateTime.Now).Ticks / TimeSpan.TicksPerSecond).ToString(CultureInfo.InvariantCulture));
                 return STATUS_OK;
             }
         }
