@@ -167,27 +167,4 @@ Public Class DatabaseTests
         Dim last As DataRow = dt.Rows(dt.Rows.Count - 1)
         Assert.Equal({"4711", "Schraube M4"}, {last(0).ToString, last(1).ToString})
     End Sub
-
-    Private Class KeyResources
-        Inherits Resources.ResourceManager
-        Public Overrides Function GetString(name As String) As String
-            Return name
-        End Function
-        Public Overrides Function GetString(name As String, culture As Globalization.CultureInfo) As String
-            Return name
-        End Function
-    End Class
-
-    Private Class NoView
-        Implements RALMETEC.IViewRefresh
-        Public Sub SetRowIcons(dt As DataTable) Implements RALMETEC.IViewRefresh.SetRowIcons
-        End Sub
-        Public Sub SetNotify(eMode As RALMETEC.fMain.NotifyState, sMsg As String) Implements RALMETEC.IViewRefresh.SetNotify
-        End Sub
-        Public Sub SetLog(sText As String) Implements RALMETEC.IViewRefresh.SetLog
-        End Sub
-        Public Property pBar_ActValue As Integer Implements RALMETEC.IViewRefresh.pBar_ActValue
-        Public Property pBar_Visible As Boolean Implements RALMETEC.IViewRefresh.pBar_Visible
-        Public Property pBar_MaxValue As Integer Implements RALMETEC.IViewRefresh.pBar_MaxValue
-    End Class
 End Class

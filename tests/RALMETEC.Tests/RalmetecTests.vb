@@ -60,27 +60,4 @@ Public Class RalmetecTests
         Assert.Equal({"123", "x", "0"}, dt.Rows(0).ItemArray.Select(Function(o) o.ToString).ToArray)
         Assert.Equal({"abc", "ERROR", "3"}, dt.Rows(1).ItemArray.Select(Function(o) o.ToString).ToArray)
     End Sub
-
-    Private Class KeyResources
-        Inherits Resources.ResourceManager
-        Public Overrides Function GetString(name As String) As String
-            Return name
-        End Function
-        Public Overrides Function GetString(name As String, culture As Globalization.CultureInfo) As String
-            Return name
-        End Function
-    End Class
-
-    Private Class NoView
-        Implements RALMETEC.IViewRefresh
-        Public Sub SetRowIcons(dt As DataTable) Implements RALMETEC.IViewRefresh.SetRowIcons
-        End Sub
-        Public Sub SetNotify(eMode As RALMETEC.fMain.NotifyState, sMsg As String) Implements RALMETEC.IViewRefresh.SetNotify
-        End Sub
-        Public Sub SetLog(sText As String) Implements RALMETEC.IViewRefresh.SetLog
-        End Sub
-        Public Property pBar_ActValue As Integer Implements RALMETEC.IViewRefresh.pBar_ActValue
-        Public Property pBar_Visible As Boolean Implements RALMETEC.IViewRefresh.pBar_Visible
-        Public Property pBar_MaxValue As Integer Implements RALMETEC.IViewRefresh.pBar_MaxValue
-    End Class
 End Class

@@ -36,17 +36,4 @@ Public Class ReadJobsTests
         Assert.Equal("EAN-13", dt.Rows(1)(2))
         Directory.Delete(dir, True)
     End Sub
-
-    Private Class NoView
-        Implements RALMETEC.IViewRefresh
-        Public Sub SetRowIcons(dt As DataTable) Implements RALMETEC.IViewRefresh.SetRowIcons
-        End Sub
-        Public Sub SetNotify(eMode As RALMETEC.fMain.NotifyState, sMsg As String) Implements RALMETEC.IViewRefresh.SetNotify
-        End Sub
-        Public Sub SetLog(sText As String) Implements RALMETEC.IViewRefresh.SetLog
-        End Sub
-        Public Property pBar_ActValue As Integer Implements RALMETEC.IViewRefresh.pBar_ActValue
-        Public Property pBar_Visible As Boolean Implements RALMETEC.IViewRefresh.pBar_Visible
-        Public Property pBar_MaxValue As Integer Implements RALMETEC.IViewRefresh.pBar_MaxValue
-    End Class
 End Class

@@ -228,16 +228,6 @@ Public Class SendTests
         End Get
     End Property
 
-    Private Class KeyResources
-        Inherits Resources.ResourceManager
-        Public Overrides Function GetString(name As String) As String
-            Return name
-        End Function
-        Public Overrides Function GetString(name As String, culture As Globalization.CultureInfo) As String
-            Return name
-        End Function
-    End Class
-
     Private Class MainList
         Implements RALMETEC.IViewRefresh
         Public Shown As DataTable
