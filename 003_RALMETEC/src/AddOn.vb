@@ -70,12 +70,7 @@ Public Class AddOn
                     ' Show is modeless, so releasing the reference leaves the window open.
                     browser = Nothing
                 Case 2
-                    ' Mono's shell execute fails for a web address; on Unix xdg-open gets it (as in solviLia).
-                    If Environment.OSVersion.Platform = PlatformID.Unix Then
-                        System.Diagnostics.Process.Start("xdg-open", """" & New Uri(objAddOn.WebShopUrl).AbsoluteUri & """")
-                    Else
-                        System.Diagnostics.Process.Start(objAddOn.WebShopUrl)
-                    End If
+                    WebBrowserIntern.frmWebBrowser.Start_Browser(objAddOn.WebShopUrl)
             End Select
         End If
         Return bret

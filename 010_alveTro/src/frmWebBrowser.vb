@@ -192,10 +192,11 @@ Public Class frmWebBrowser
     End Sub
 
     ''' <summary>
+    ''' Opens a web address in the system's browser (also for solviLia and the add-on's shop).
     ''' Mono's shell execute fails for a web address even where xdg-open is installed, so on Unix
     ''' the address goes to xdg-open itself, escaped so that its quotes and spaces stay in it.
     ''' </summary>
-    Private Shared Sub Start_Browser(url As String)
+    Public Shared Sub Start_Browser(url As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
             Process.Start("xdg-open", """" & New Uri(url).AbsoluteUri & """")
         Else

@@ -306,15 +306,7 @@ namespace solviLia
 					{
 						throw new WebException("Web Scripts Request: " + text);
 					}
-					// Mono's shell execute fails for web addresses even where xdg-open is installed; on Unix xdg-open gets the address itself.
-					if (Environment.OSVersion.Platform == PlatformID.Unix)
-					{
-						System.Diagnostics.Process.Start("xdg-open", "\"" + uri.AbsoluteUri + "\"");
-					}
-					else
-					{
-						System.Diagnostics.Process.Start(uri.AbsoluteUri);
-					}
+					WebBrowserIntern.frmWebBrowser.Start_Browser(uri.AbsoluteUri);
 					break;
 				}
 				}
