@@ -71,35 +71,35 @@ Public Class cReceiver
     Private Function read_FromScanner(ByVal eMode As ReadModes, ByVal sPort As String, ByVal myScanner As Scanner) As String(,)
         Dim dtDevice As DataTable
         If myScanner Is Nothing Then Return Nothing
-        If eMode = ReadModes.Scanner Then
-            If Not scDevice.bWithEvents Then
-                If Not myScanner.connect_scanner(sPort, CInt(Val(scDevice.sPortBaud)), scDevice.sPortSuffix, scDevice.sPortParameter, scDevice.bWithEvents, Not ralmetec.bPollingBetrieb) Then
-                    _ViewRefresh.SetLog(translate.GetString("Err_ScannerOpen"))
-                    Return Nothing
-                End If
+        Dim bClose As Boolean = eMode = ReadModes.Scanner AndAlso Not scDevice.bWithEvents
+        If bClose Then
+            If Not myScanner.connect_scanner(sPort, CInt(Val(scDevice.sPortBaud)), scDevice.sPortSuffix, scDevice.sPortParameter, scDevice.bWithEvents, Not ralmetec.bPollingBetrieb) Then
+                _ViewRefresh.SetLog(translate.GetString("Err_ScannerOpen"))
+                Return Nothing
             End If
-            Try
+        End If
+        ' The fields are resolved while the scanner is open: device variables (GetParam) read it.
+        Try
+            If eMode = ReadModes.Scanner Then
                 ' The scanner's clock is set on each read when the profile asks for it.
                 If scDevice.bWithClock AndAlso profile.soSetClock > 0 Then
                     myScanner.SetTime(If(profile.soSetClock = 2, Date.UtcNow, Date.Now))
                 End If
                 If Not myScanner.ReadAll() Then Return Nothing
-                dtDevice = myScanner.pInhaltAll()
-            Finally
-                If Not scDevice.bWithEvents Then myScanner.close_scanner(scDevice.bWithEvents)
-            End Try
-        Else
+            End If
             dtDevice = myScanner.pInhaltAll()
-        End If
-        If dtDevice Is Nothing OrElse dtDevice.Rows.Count = 0 Then Return Nothing
+            If dtDevice Is Nothing OrElse dtDevice.Rows.Count = 0 Then Return Nothing
 
-        Dim sArr(profile.FieldCount - 1, dtDevice.Rows.Count - 1) As String
-        For r As Integer = 0 To dtDevice.Rows.Count - 1
-            For i As Integer = 0 To profile.FieldCount - 1
-                sArr(i, r) = myScanner.get_ScannerVariable(fieldSource(i), dtDevice, r, i, r = 0 And i = 0)
+            Dim sArr(profile.FieldCount - 1, dtDevice.Rows.Count - 1) As String
+            For r As Integer = 0 To dtDevice.Rows.Count - 1
+                For i As Integer = 0 To profile.FieldCount - 1
+                    sArr(i, r) = myScanner.get_ScannerVariable(fieldSource(i), dtDevice, r, i, r = 0 And i = 0)
+                Next
             Next
-        Next
-        Return sArr
+            Return sArr
+        Finally
+            If bClose Then myScanner.close_scanner(scDevice.bWithEvents)
+        End Try
     End Function
 
     ''' <summary>
@@ -354,7 +354,7 @@ Public Class cReceiver
                             If Not sDest.EndsWith("\") Then sDest &= "\"
                             For Each sFile As String In Directory.GetFiles(sDir, Path.GetFileName(sSource))
                                 _ViewRefresh.SetLog("Sync > " & sFile)
-                                If Not myScanner.SendFile(sFile, sDest & Path.GetFileName(sFile), ceDel(i)) Then bret = False
+                                If Not myScanner.SendFile(sFile, sDest, ceDel(i)) Then bret = False
                             Next
                         End If
                         If Not String.IsNullOrEmpty(toPc(i)) AndAlso scDevice.bWithReceiveFile Then

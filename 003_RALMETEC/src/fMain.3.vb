@@ -164,7 +164,7 @@ Partial Public Class fMain
 
                         If ralmetec.bPollMorePortsStarted = True Then
                             'Bereich activ ?
-                            ralmetec.act_dtPollPortActions.Rows(index)(1) = String.Concat(Format(Now, "HH:mm"), " ", ralmetec.act_dtScans.Rows.Count, " row(s) received.")
+                            ralmetec.act_dtPollPortActions.Rows(index)(1) = String.Concat(Format(Now, "HH:mm"), " ", ralmetec.act_dtScans.Rows.Count.ToString(), " row(s) received.")
                             ' index is the port's position in ralmetec.sPollPorts.
                             ' ralmetec.act_dtPollPortActions therefore needs one row per port, in the
                             ' same order.
@@ -249,7 +249,7 @@ Partial Public Class fMain
                 If scDevice.bWithEvents = True Then
                     If ralmetec.bPollMorePortsStarted = True Then
                         'Bereich activ ?
-                        ralmetec.act_dtPollPortActions.Rows(0)(1) = String.Concat(Format(Now, "HH:mm"), " ", ralmetec.act_dtScans.Rows.Count, " row(s) received.")
+                        ralmetec.act_dtPollPortActions.Rows(0)(1) = String.Concat(Format(Now, "HH:mm"), " ", ralmetec.act_dtScans.Rows.Count.ToString(), " row(s) received.")
                         ListViewPoll = Design.FillListview(ListViewPoll, ralmetec.act_dtPollPortActions, 0, True, False)
                     End If
                 End If
