@@ -175,6 +175,10 @@ Public Class cReceiver
     ''' Turns the raw values sArr(field, row) into rows of act_dtScans: general variables,
     ''' lookups, extraction and formatting of each field, then the field checks that set the
     ''' status column. bProcess is False for the backup log, whose values are already final.
+    ''' With grouping on (profile.bGroup), a row whose grouping fields (FeldProperty.Group) all equal
+    ''' those of a row taken in before it in this pass is merged into that row: each summing field
+    ''' (FeldProperty.Summarise) holds the sum, formatted with the field's own format, and the
+    ''' other fields keep the first row's value.
     ''' </summary>
     Private Sub add_Rows(ByVal sArr(,) As String, ByVal bProcess As Boolean)
         Dim iFields As Integer = profile.FieldCount
@@ -197,8 +201,12 @@ Public Class cReceiver
         _ViewRefresh.pBar_MaxValue = iRows
         _ViewRefresh.pBar_ActValue = 0
         _ViewRefresh.pBar_Visible = True
+        Dim groups As New Dictionary(Of String, DataRow)
+        Dim sums As New Dictionary(Of String, Double())
+        Dim sRaw(iFields - 1) As String
         Try
             For r As Integer = 0 To iRows - 1
+                Dim sKey As String = Nothing
                 If bProcess Then
                     For i As Integer = 0 To iFields - 1
                         sArr(i, r) = Allg.replace_Variable(dt, If(sArr(i, r), ""), -1)
@@ -212,8 +220,20 @@ Public Class cReceiver
                         End If
                     Next
                     For i As Integer = 0 To iFields - 1
-                        sArr(i, r) = Allg.get_ValueFormated(i, Allg.ExtractField(sArr(i, r), i, r))
+                        sRaw(i) = Allg.ExtractField(sArr(i, r), i, r)
+                        sArr(i, r) = Allg.get_ValueFormated(i, sRaw(i))
                     Next
+                    If profile.bGroup Then
+                        sKey = ""
+                        For i As Integer = 0 To iFields - 1
+                            If Val(Allg.get_FieldProperty(profile.FieldPropertyString, i, FeldProperty.Group)) <> 0 Then sKey &= sArr(i, r) & vbNullChar
+                        Next
+                        If groups.ContainsKey(sKey) Then
+                            add_Sums(groups(sKey), sums(sKey), sRaw)
+                            _ViewRefresh.pBar_ActValue = r + 1
+                            Continue For
+                        End If
+                    End If
                 End If
                 Dim dr As DataRow = dt.NewRow
                 For i As Integer = 0 To iFields - 1
@@ -221,6 +241,10 @@ Public Class cReceiver
                 Next
                 dr(iFields) = check_Row(dr, iFields, bProcess).GetHashCode().ToString
                 dt.Rows.Add(dr)
+                If sKey IsNot Nothing Then
+                    groups.Add(sKey, dr)
+                    sums.Add(sKey, sRaw.Select(Function(v) to_Number(v)).ToArray())
+                End If
                 _ViewRefresh.pBar_ActValue = r + 1
             Next
         Finally
@@ -228,6 +252,22 @@ Public Class cReceiver
             _ViewRefresh.pBar_Visible = False
         End Try
     End Sub
+
+    ''' <summary>Adds the summing fields of sRaw to the group's sums and shows them in its row.</summary>
+    Private Sub add_Sums(ByVal dr As DataRow, ByVal dSums() As Double, ByVal sRaw() As String)
+        For i As Integer = 0 To sRaw.Length - 1
+            If Val(Allg.get_FieldProperty(profile.FieldPropertyString, i, FeldProperty.Summarise)) = 0 Then Continue For
+            dSums(i) += to_Number(sRaw(i))
+            dr(i) = Allg.get_ValueFormated(i, dSums(i).ToString())
+        Next
+    End Sub
+
+    ''' <summary>A value as the user's culture writes numbers; 0 when it is none.</summary>
+    Private Shared Function to_Number(ByVal sValue As String) As Double
+        Dim d As Double
+        Double.TryParse(sValue, Globalization.NumberStyles.Any, Globalization.CultureInfo.CurrentCulture, d)
+        Return d
+    End Function
 
     Private Function hasLookup(ByVal sArr(,) As String) As Boolean
         For Each s As String In sArr
@@ -239,7 +279,8 @@ Public Class cReceiver
     ''' <summary>
     ''' Runs the pattern check of each field that has one (slots Check to CheckNotOkSend): on a
     ''' match or a miss the configured column gets its value and the message is shown. A miss
-    ''' marks the row as erroneous, and as not to be sent when CheckNotOkSend is set.
+    ''' keeps the row back (not to be sent) unless CheckNotOkSend ("send anyway") is set, in which
+    ''' case it is sent marked as erroneous.
     ''' </summary>
     Private Function check_Row(ByVal dr As DataRow, ByVal iFields As Integer, ByVal bShowMessages As Boolean) As CheckColumnImage
         Dim eStatus As CheckColumnImage = CheckColumnImage.RowIsNew
@@ -256,7 +297,7 @@ Public Class cReceiver
                 pMsg = FeldProperty.CheckNotOkMsg : pMsgTxt = FeldProperty.CheckNotOkMsgTxt
                 pCol = FeldProperty.CheckNotOkCol : pColName = FeldProperty.CheckNotOkColName : pColValue = FeldProperty.CheckNotOkColValue
                 If eStatus <> CheckColumnImage.RowWithErrornotSent Then eStatus = CheckColumnImage.RowWithError
-                If Val(Allg.get_FieldProperty(fps, i, FeldProperty.CheckNotOkSend)) <> 0 Then eStatus = CheckColumnImage.RowWithErrornotSent
+                If Val(Allg.get_FieldProperty(fps, i, FeldProperty.CheckNotOkSend)) = 0 Then eStatus = CheckColumnImage.RowWithErrornotSent
             End If
             If Val(Allg.get_FieldProperty(fps, i, pCol)) <> 0 Then
                 ' The column is named as a variable, "[col.Header]".

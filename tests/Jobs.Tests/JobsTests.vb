@@ -251,6 +251,32 @@ Public Class JobsTests
         Assert.Equal(Path.Combine(_dir, "doc", "manual.pdf"), File.ReadAllText(seen).Trim())
     End Sub
 
+    ''' <summary>Data → import with grouping on the first field and summing on the second: rows with
+    ''' the same key become one row that holds the sum; the others stay as they are.</summary>
+    <Fact>
+    Public Sub ImportGroupsRowsByTheGroupingFieldAndSumsTheSummingField()
+        Dim p As profile_structure = Prof
+        p.FieldPropertyString(0) = Allg.set_FieldProperty(p.FieldPropertyString(0), FeldProperty.Group, "-1")
+        p.FieldPropertyString(1) = Allg.set_FieldProperty(p.FieldPropertyString(1), FeldProperty.Summarise, "-1")
+        p.bGroup = True
+        Prof = p
+        Assert.Equal({"A;4", "B;2"}, ImportRows("A;1", "B;2", "A;3").Select(Function(r) r(0).ToString() & ";" & r(1).ToString()))
+    End Sub
+
+    ''' <summary>Data → import: a value failing its field's check is kept back unless "send anyway"
+    ''' (CheckNotOkSend) is ticked; then it is sent marked as an error.</summary>
+    <Fact>
+    Public Sub ValueFailingItsCheckIsKeptBackUnlessSendAnywayIsTicked()
+        Dim p As profile_structure = Prof
+        Dim checked As String = Allg.set_FieldProperty(Allg.set_FieldProperty(p.FieldPropertyString(1), FeldProperty.Check, "1"), FeldProperty.CheckNotOkMsg, "0")
+        p.FieldPropertyString(1) = checked
+        Prof = p
+        Assert.Equal(CInt(CheckColumnImage.RowWithErrornotSent).ToString(), CStr(ImportRows("4711;x")(0)(cReceiver.STATUS_COLUMN)))
+        p.FieldPropertyString(1) = Allg.set_FieldProperty(checked, FeldProperty.CheckNotOkSend, "-1")
+        Prof = p
+        Assert.Equal(CInt(CheckColumnImage.RowWithError).ToString(), CStr(ImportRows("4711;x")(0)(cReceiver.STATUS_COLUMN)))
+    End Sub
+
 #Region "Helpers"
     Private Shared Property Ral As ralmetec_structure
         Get
@@ -280,6 +306,17 @@ Public Class JobsTests
         Dim p As New profile_structure
         Assert.True(Allg.readConfigProfile(Path.Combine(Path.GetDirectoryName(Asm.Location), "Profiles", "Default.ini"), False, p))
         Return p
+    End Function
+
+    ''' <summary>Data → import of a file with the header line and these rows, as the main window reads it.</summary>
+    Private Function ImportRows(ParamArray lines As String()) As DataRow()
+        Dim r As ralmetec_structure = Ral : r.act_dtScans = Nothing : Ral = r
+        Dim csv As String = Path.Combine(_dir, "import.csv")
+        File.WriteAllLines(csv, {"Barcode;Menge"}.Concat(lines))
+        Using main As fMain = NewMain()
+            Assert.True(CBool(Invoke(main, "main_ReceivingRecords", ReadModes.FromImportFile, "-1", csv)))
+        End Using
+        Return Ral.act_dtScans.Rows.Cast(Of DataRow)().ToArray()
     End Function
 
     ''' <summary>The main window as main_Start leaves it for these jobs (with its log window).</summary>
