@@ -430,8 +430,8 @@ Partial Public Class fMain
         ' bDebugging still holds the old state at this point and is updated only at the end.
         ' Turning debug off shows the log folder. Turning it on raises the logger to debug level.
         If ralmetec.bDebugging Then
-            MsgBox(String.Format(translate.GetString("fMain_Debug1"), vbNewLine, ralmetec.sPathProg & "\logfiles"))
-            IWR_WIN.IO.ExecShell(ralmetec.sPathProg & "\logfiles", "", ProcessWindowStyle.Normal)
+            MsgBox(String.Format(translate.GetString("fMain_Debug1"), vbNewLine, logmanager.LogFolder))
+            IWR_WIN.IO.ExecShell(logmanager.LogFolder, "", ProcessWindowStyle.Normal)
         Else
             MsgBox(String.Format(translate.GetString("fMain_Debug2"), vbNewLine))
             logmanager.setLoggingLevel(logger, IWRLogManager.LOGLEVEL_DEBUG)

@@ -53,7 +53,7 @@ Public Class frmAboutDetails
         End With
 
         With LinkLabel5
-            .Text = modDeclarations.ralmetec.sPathApp & "\logfiles"
+            .Text = Logging.IWRLogManager.getInstance().LogFolder
         End With
 
         With LinkLabel6

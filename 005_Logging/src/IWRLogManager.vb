@@ -85,6 +85,13 @@ Public Class IWRLogManager
         logger.setLogLevel(level)
     End Sub
 
+    ''' <summary>The folder that holds the default log and the error log.</summary>
+    Public ReadOnly Property LogFolder As String
+        Get
+            Return Path.GetDirectoryName(defaultLogPath)
+        End Get
+    End Property
+
     ''' <summary>The default log file, "" when none has been written.</summary>
     Public Function getDefaultLogPath(dummy As String) As String
         Return If(File.Exists(defaultLogPath), defaultLogPath, "")

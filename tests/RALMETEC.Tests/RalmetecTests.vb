@@ -45,7 +45,7 @@ Public Class RalmetecTests
         File.WriteAllLines(f, {"a;b", "123;x", "abc;y"})
         Dim p As New RALMETEC.profile_structure
         p.FieldPropertyString = {
-            "[import.1]|code|0|0|0|0|0|0||0|0|=|=|=|=|=|1|1|1|^[0-9]+$|0||0|[col.code]|OK|0||1|[col.state]|ERROR|1",
+            "[import.1]|code|0|0|0|0|0|0||0|0|=|=|=|=|=|1|1|1|^[0-9]+$|0||0|[col.code]|OK|0||1|[col.state]|ERROR|0",
             "[import.2]|state|0|0|0|0|0|0||0|0|=|=|=|=|=|1|1|0|[0-9]+|0||0|[col.state]|OK|0||0|[col.state]|ERROR|0"}
         p.FieldCount = 2
         p.ImportTrenner = ";"

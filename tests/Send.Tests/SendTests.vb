@@ -48,7 +48,7 @@ Public Class SendTests
 
     Private Sub Profile(name As String, check As Integer, condition As String, ParamArray lines() As String)
         File.WriteAllLines(tmp & name & ".ini", {"[SCANNER]", "MODEL=FILE", "[misc]", "scanlog=0", "[receiving_fields]",
-            "1=[import.1]|code|0|0|0|0|0|0||0|0|" & condition & "|=|=|=|=|1|1|" & check & "|^[0-9]+$|0||0|[col.code]|OK|0||1|[col.menge]|ERROR|1",
+            "1=[import.1]|code|0|0|0|0|0|0||0|0|" & condition & "|=|=|=|=|1|1|" & check & "|^[0-9]+$|0||0|[col.code]|OK|0||1|[col.menge]|ERROR|0",
             "2=[import.2]|menge|0|0|0|0|0|0||0|0|=|=|=|=|=|1|1|0||0||0|[col.menge]|OK|0||0|[col.menge]|ERROR|0",
             "[import_file]", "fields=1,2", "separator=;"}.Concat(lines))
     End Sub
