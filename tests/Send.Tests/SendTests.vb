@@ -13,7 +13,7 @@ Public Class SendTests
 
     Private Shared ReadOnly Decl As Type = GetType(RALMETEC.cSender).Assembly.GetType("RALMETEC.modDeclarations")
     Private ReadOnly tmp As String = Path.Combine(Path.GetTempPath(), "send-" & Guid.NewGuid().ToString("N")) & "/"
-    Private ReadOnly view As New MainList()
+    Private ReadOnly view As New NoView()
 
     Public Sub New()
         Directory.CreateDirectory(tmp)
@@ -227,21 +227,6 @@ Public Class SendTests
             Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))
         End Get
     End Property
-
-    Private Class MainList
-        Implements RALMETEC.IViewRefresh
-        Public Shown As DataTable
-        Public Sub SetRowIcons(dt As DataTable) Implements RALMETEC.IViewRefresh.SetRowIcons
-            Shown = dt
-        End Sub
-        Public Sub SetNotify(eMode As RALMETEC.fMain.NotifyState, sMsg As String) Implements RALMETEC.IViewRefresh.SetNotify
-        End Sub
-        Public Sub SetLog(sText As String) Implements RALMETEC.IViewRefresh.SetLog
-        End Sub
-        Public Property pBar_ActValue As Integer Implements RALMETEC.IViewRefresh.pBar_ActValue
-        Public Property pBar_Visible As Boolean Implements RALMETEC.IViewRefresh.pBar_Visible
-        Public Property pBar_MaxValue As Integer Implements RALMETEC.IViewRefresh.pBar_MaxValue
-    End Class
 End Class
 
 ''' <summary>A server program (Debian's pyftpdlib and aiosmtpd, the web shop stand-in, npm's Azurite) on 127.0.0.1, on a

@@ -11,10 +11,12 @@ Friend Class KeyResources
     End Function
 End Class
 
-''' <summary>A main window that shows nothing, for cReceiver.</summary>
+''' <summary>A main window that shows nothing, for cReceiver and cSender; it keeps the table whose row icons were set last.</summary>
 Friend Class NoView
     Implements RALMETEC.IViewRefresh
+    Public Shown As DataTable
     Public Sub SetRowIcons(dt As DataTable) Implements RALMETEC.IViewRefresh.SetRowIcons
+        Shown = dt
     End Sub
     Public Sub SetNotify(eMode As RALMETEC.fMain.NotifyState, sMsg As String) Implements RALMETEC.IViewRefresh.SetNotify
     End Sub
