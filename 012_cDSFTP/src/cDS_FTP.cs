@@ -251,10 +251,9 @@ namespace cDS_FTP
 			if (sPfad == null | sDateiname == null | sServer == null)
 				throw new ArgumentException("Required properties were not set.");
 
-			// The request is reused when no connection setting changed; SendSync always rebuilds
-			// it, because an FtpWebRequest serves only one transfer.
-			if (blnReinit)
-				initFTPrequest();
+			// The request is rebuilt for every send, as in SendSync, because an FtpWebRequest
+			// serves only one transfer.
+			initFTPrequest();
 
 			// The callback is stored in a field, so a second SendAsynch started before completion
 			// replaces the callback of the first.
@@ -275,8 +274,10 @@ namespace cDS_FTP
 		private void writeFileDelegate(IAsyncResult ar)
 		{
 			asyncReqStream.EndWrite(ar);
-			// The callback runs on the completion thread right after the write ends; the request
-			// stream is not closed here and no server response is read.
+			asyncReqStream.Close();
+			((FtpWebResponse)ftp.GetResponse()).Close();
+			// The callback runs on the completion thread after the request stream is closed and
+			// the server response is read.
 			asyncDelegate();
 		}
 
@@ -355,8 +356,6 @@ namespace cDS_FTP
 					webReq.UsePassive = !blnModusAktiv;
 					webReq.UseBinary = blnBinaer;
 					webReq.KeepAlive = false;
-					// Cleared only after the request is fully configured, so a failed setup leaves
-					// the next asynchronous send rebuilding the request.
 					blnReinit = false;
 
 					ftp = webReq;
