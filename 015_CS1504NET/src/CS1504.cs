@@ -233,6 +233,10 @@ namespace CS1504NET
                             StringBuilder vers = new StringBuilder();
                             iRet = Opticon.csp2.GetDllVersion(vers, 20);
                             strRetParam = vers.ToString();
+                            if (iRet >= 0)
+                            {
+                                iRet = 0;
+                            }
 							break;
 						}
 
@@ -241,7 +245,7 @@ namespace CS1504NET
                             StringBuilder ver_str = new StringBuilder();
                             iRet = Opticon.csp2.GetDllVersion(ver_str, 20);
                             // On a negative result iRet keeps the error code and the switch below
-                            // throws. The DLL_VERSION2 branch passes the result through unchanged.
+                            // throws. The DLL_VERSION2 branch treats the result the same way.
                             if (iRet >= 0)
                             {
                                 strRetParam = ver_str.ToString();
