@@ -1,5 +1,5 @@
 #!/usr/bin/env python3
-"""Stand-in for the Cipherlab 8xxx cradle (scanner model CLAB, driver 008_ScannerClab).
+"""Stand-in for the Cipherlab 8xxx cradle (scanner model CLAB, driver ScannerClab).
 
 Answers the driver's commands on a serial line, each line ended by a carriage return:
   R  read:   one line per stored scan, then OVER
