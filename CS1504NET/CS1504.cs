@@ -281,8 +281,7 @@ namespace CS1504NET
                         // Only one byte is requested, but ToInt32 reads four. The remaining bytes
                         // of the fresh buffer are zero, so the result is the single byte's value,
                         // 0 to 255.
-                        object iRetParam = BitConverter.ToInt32(T, 0);
-                        strRetParam = (iRetParam.ToString());
+                        strRetParam = BitConverter.ToInt32(T, 0).ToString();
                         break;
 					}
 			}
@@ -576,7 +575,6 @@ namespace CS1504NET
 					catch (Exception ex)
 					{
 						ProjectData.SetProjectError(ex);
-						Exception e = ex;
 						iRet = 0;
 						// When GetPacket throws, the row is still added with this fixed timestamp.
 						// updateDataTime then makes ReadAll throw "LOW POWER" after all rows are
@@ -839,7 +837,6 @@ namespace CS1504NET
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception e = ex;
 				// This is the same fallback date as in ReadAll, so scans and clock read after a
 				// failure can be recognized by it.
 				datTime = Conversions.ToDate("01/01/2009 12:00:00");
@@ -923,8 +920,7 @@ namespace CS1504NET
 			catch (ManagementException ex)
 			{
 				ProjectData.SetProjectError(ex);
-                ManagementException e = ex;
-                throw new ScannerInterface.PortNotFoundException("Ports konnten nicht ermittelt werden!", e);
+                throw new ScannerInterface.PortNotFoundException("Ports konnten nicht ermittelt werden!", ex);
             }
 
 			return val;

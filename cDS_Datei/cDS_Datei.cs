@@ -261,11 +261,10 @@ namespace cDS_Datei
                             }
                             catch (Exception ex)
                             {
-                                Exception argException1 = ex;
                                 // A start failure is shown in a message box and not rethrown, so
                                 // SaveData still completes normally and sLastError stays "kein
                                 // Fehler".
-                                Interaction.MsgBox(argException1.Message + "\r\n (" + sExProg + " " + sExParam + ")", MsgBoxStyle.OkOnly, null);
+                                Interaction.MsgBox(ex.Message + "\r\n (" + sExProg + " " + sExParam + ")", MsgBoxStyle.OkOnly, null);
                             }
                         }
 
@@ -273,13 +272,12 @@ namespace cDS_Datei
                 }
 
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
                 // Every failure inside the try, including an I/O error, is stored in sLastError
                 // and rethrown as ArgumentException with the same message. The original exception
                 // type is not passed on.
-                Exception argException2 = ex2;
-                sLastError = argException2.Message.ToString();
+                sLastError = ex.Message;
                 throw new System.ArgumentException(sLastError);
                
             }

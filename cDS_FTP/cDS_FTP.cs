@@ -360,9 +360,8 @@ namespace cDS_FTP
 
 					ftp = webReq;
 				}
-				catch (System.Exception e)
+				catch (System.Exception ex)
 				{
-					System.Exception ex = e;
 					throw new WebException("Connection could not be established.", ex);
 				}
 			}
@@ -402,9 +401,8 @@ namespace cDS_FTP
 
 				blnReinit = false;
 			}
-			catch (System.Exception e)
+			catch (System.Exception ex)
 			{
-				System.Exception ex = e;
 				throw new WebException("Connection error to SFTP server " + sServer.ToString(), ex);
 			}
 		}
