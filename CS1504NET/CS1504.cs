@@ -264,7 +264,7 @@ namespace CS1504NET
 
                         // The serial number is returned in a 32-byte buffer. It is decoded as
                         // two-byte chars, giving 16 characters, and padding NULs are removed.
-                        iRet = Opticon.csp2.GetParam(38, S, S.Length);
+                        iRet = Opticon.csp2.GetParam(PRM_SRIAL_NUMBER, S, S.Length);
                         strRetParam = BytesToString(S).Trim();
                         strRetParam = strRetParam.Replace("\0", "");
                             break;

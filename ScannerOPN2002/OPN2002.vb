@@ -155,20 +155,20 @@ Public Class OPN2002
         Select Case param
             ' ReadData runs before GetDeviceId. Both return codes are overwritten and zwErg is set
             ' to 0, so this case never reaches BestimmeException.
-            Case 1002
+            Case ScannerInterface.ScParameter.DEVICE_ID
                 zwErg = Opticon.csp2.ReadData
                 Dim name As String = ""
                 zwErg = Opticon.csp2.GetDeviceId(name)
                 wert = name
                 zwErg = 0
-            Case 1008
+            Case ScannerInterface.ScParameter.DLL_VERSION
                 Dim DLLVersion As New System.Text.StringBuilder
                 zwErg = Opticon.csp2.GetDllVersion(DLLVersion, 20)
                 wert = DLLVersion.ToString
                 ' Any non-negative result counts as success; 20 is the buffer capacity passed to
                 ' the library.
                 If zwErg >= 0 Then zwErg = 0
-            Case 1013
+            Case ScannerInterface.ScParameter.FIRMENWARE_VERSION
                 Dim SoftwareVersion As New System.Text.StringBuilder
                 zwErg = Opticon.csp2.GetSwVersion(SoftwareVersion, 9)
                 ' On a negative result wert stays Nothing and the error code is thrown below.
@@ -437,7 +437,7 @@ Public Class OPN2002
                 Else
                     Throw New ScannerInterface.WrongParameterException("Die Daten, die übergeben wurden, sind zu gross.")
                 End If
-            Case 1007
+            Case ScannerInterface.ScParameter.DEFAULT_DEVICE
                 ' Restores the device defaults; the parsed value is not used.
                 zwErg = Opticon.csp2.SetDefaults()
             Case Else
