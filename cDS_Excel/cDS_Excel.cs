@@ -164,7 +164,7 @@ namespace cDS_Excel
             insert.Append("INSERT INTO [");
             insert.Append(TABLENAME);
             insert.Append("$] (");
-            for (int i = 0, loopTo = sDatensatz.Columns.Count - 1; i <= loopTo; i++)
+            for (int i = 0; i < sDatensatz.Columns.Count; i++)
             {
                 // Names are trimmed and dots turned into underscores exactly as in CREATE TABLE,
                 // so the INSERT targets the same column names the new sheet received.
@@ -180,11 +180,11 @@ namespace cDS_Excel
             // The column list is the same for every row, so it is built once and copied per
             // record.
             var baseinsert = insert.ToString();
-            for (int i = 0, loopTo1 = sDatensatz.Rows.Count - 1; i <= loopTo1; i++)
+            for (int i = 0; i < sDatensatz.Rows.Count; i++)
             {
                 var record = new System.Text.StringBuilder(baseinsert);
                 var values = new List<object>();
-                for (int j = 0, loopTo2 = sDatensatz.Columns.Count - 1; j <= loopTo2; j++)
+                for (int j = 0; j < sDatensatz.Columns.Count; j++)
                 {
                     // values are passed as parameters
                     record.Append("?");
@@ -252,7 +252,7 @@ namespace cDS_Excel
                     strb.Append("CREATE TABLE ");
                     strb.Append(TABLENAME);
                     strb.Append("(");
-                    for (int i = 0, loopTo = sDatensatz.Columns.Count - 1; i <= loopTo; i++)
+                    for (int i = 0; i < sDatensatz.Columns.Count; i++)
                     {
                         strb.Append("[" + sDatensatz.Columns[i].ColumnName.Trim().Replace(".", "_") + "]");
                         strb.Append(" ");
@@ -287,7 +287,7 @@ namespace cDS_Excel
                     DataTable dt = connection.GetSchema("Columns", restrictions);
                     var headers = getHeaders(ref dt);
                     bool equalSchema = true;
-                    for (int i = 0, loopTo1 = sDatensatz.Columns.Count - 1; i <= loopTo1; i++)
+                    for (int i = 0; i < sDatensatz.Columns.Count; i++)
                     {
                         // Each data column must appear among the sheet headers; extra sheet
                         // columns are allowed and column order is not compared.
