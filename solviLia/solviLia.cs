@@ -228,10 +228,9 @@ namespace solviLia
 			set
 			{
 				_TlsVersion = value;
-				string tlsVersion = _TlsVersion;
-				if (!(tlsVersion == "1.1"))
+				if (!(_TlsVersion == "1.1"))
 				{
-					if (tlsVersion == "1.2")
+					if (_TlsVersion == "1.2")
 					{
 						ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
 					}
@@ -261,50 +260,49 @@ namespace solviLia
 			webRequst.ContentType = "multipart/form-data; boundary=" + boundary;
 			webRequst.Method = "POST";
 			webRequst.ContentLength = contentLength;
-			Stream stream = null;
-			Stream stream2 = null;
+			Stream requestStream = null;
+			Stream responseStream = null;
 			try
 			{
-				stream = webRequst.GetRequestStream();
-				stream.Write(postHeaderBytes, 0, postHeaderBytes.Length);
-				byte[] array = new byte[checked((int)Math.Min(51200L, fileStream.Length) + 1)];
-				int num = 0;
-				num = fileStream.Read(array, 0, array.Length);
-				while (num != 0)
+				requestStream = webRequst.GetRequestStream();
+				requestStream.Write(postHeaderBytes, 0, postHeaderBytes.Length);
+				byte[] buffer = new byte[checked((int)Math.Min(51200L, fileStream.Length) + 1)];
+				int bytesRead = fileStream.Read(buffer, 0, buffer.Length);
+				while (bytesRead != 0)
 				{
-					stream.Write(array, 0, num);
-					num = fileStream.Read(array, 0, array.Length);
+					requestStream.Write(buffer, 0, bytesRead);
+					bytesRead = fileStream.Read(buffer, 0, buffer.Length);
 				}
-				stream.Write(boundaryBytes, 0, boundaryBytes.Length);
+				requestStream.Write(boundaryBytes, 0, boundaryBytes.Length);
 				fileStream.Close();
 				WebResponse response = webRequst.GetResponse();
-				stream2 = response.GetResponseStream();
-				StreamReader streamReader = new StreamReader(stream2);
-				string text = streamReader.ReadToEnd();
-				if (text.IndexOf(sRET_OK) != 0)
+				responseStream = response.GetResponseStream();
+				StreamReader streamReader = new StreamReader(responseStream);
+				string answer = streamReader.ReadToEnd();
+				if (answer.IndexOf(sRET_OK) != 0)
 				{
-					throw new WebException("Web Scripts Request: " + text);
+					throw new WebException("Web Scripts Request: " + answer);
 				}
 				switch (bBrowserStart)
 				{
 				case 1:
 				{
-					WebBrowserIntern.frmWebBrowser frmWebBrowser2 = new WebBrowserIntern.frmWebBrowser();
-					frmWebBrowser2.pUrl = text;
-					frmWebBrowser2.pProxy = vUseProxy;
-					frmWebBrowser2.pProxyByPass = vProxyBypass;
-					frmWebBrowser2.pProxyDomain = vProxyDomain;
-					frmWebBrowser2.pProxyPassword = vProxyPassword;
-					frmWebBrowser2.pProxyUrl = vProxyURL;
-					frmWebBrowser2.pProxyUser = vProxyUser;
-					frmWebBrowser2.Show();
+					WebBrowserIntern.frmWebBrowser browser = new WebBrowserIntern.frmWebBrowser();
+					browser.pUrl = answer;
+					browser.pProxy = vUseProxy;
+					browser.pProxyByPass = vProxyBypass;
+					browser.pProxyDomain = vProxyDomain;
+					browser.pProxyPassword = vProxyPassword;
+					browser.pProxyUrl = vProxyURL;
+					browser.pProxyUser = vProxyUser;
+					browser.Show();
 					break;
 				}
 				case 2:
 				{
-					if (!Uri.TryCreate(text.Trim(), UriKind.Absolute, out Uri uri) || (uri.Scheme != Uri.UriSchemeHttp && uri.Scheme != Uri.UriSchemeHttps))
+					if (!Uri.TryCreate(answer.Trim(), UriKind.Absolute, out Uri uri) || (uri.Scheme != Uri.UriSchemeHttp && uri.Scheme != Uri.UriSchemeHttps))
 					{
-						throw new WebException("Web Scripts Request: " + text);
+						throw new WebException("Web Scripts Request: " + answer);
 					}
 					WebBrowserIntern.frmWebBrowser.Start_Browser(uri.AbsoluteUri);
 					break;
@@ -319,8 +317,8 @@ namespace solviLia
 			finally
 			{
 				fileStream.Close();
-				stream?.Close();
-				stream2?.Close();
+				requestStream?.Close();
+				responseStream?.Close();
 				urlChanged = true;
 				proxyChanged = true;
 			}
