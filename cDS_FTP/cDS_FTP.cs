@@ -24,7 +24,6 @@ namespace cDS_FTP
 		private bool blnBinaer;
 		private bool blnProxy;
 		private bool blnSFTP;
-		private bool blnReinit;
 
 		private FtpWebRequest ftp;
 		private FileSent asyncDelegate;
@@ -90,7 +89,6 @@ namespace cDS_FTP
 					throw new System.ArgumentException("No path was specified.");
 				}
 				sZielPfad = value;
-				blnReinit = true;
 			}
 		}
 		public string pServer
@@ -114,7 +112,6 @@ namespace cDS_FTP
 				if (Uri.TryCreate(value, UriKind.RelativeOrAbsolute, out tmpUri))
 				{
 					sServer = tmpUri;
-					blnReinit = true;
 				}
 				else
 				{
@@ -131,7 +128,6 @@ namespace cDS_FTP
 			set
 			{
 				iPort = value;
-				blnReinit = true;
 			}
 		}
 		public string pBenutzername
@@ -143,7 +139,6 @@ namespace cDS_FTP
 			set
 			{
 				sBenutzername = value;
-				blnReinit = true;
 			}
 		}
 		public string pPasswort
@@ -155,7 +150,6 @@ namespace cDS_FTP
 			set
 			{
 				sPasswort = value;
-				blnReinit = true;
 			}
 		}
 		public bool pModusAktiv
@@ -167,7 +161,6 @@ namespace cDS_FTP
 			set
 			{
 				blnModusAktiv = value;
-				blnReinit = true;
 			}
 		}
 		public bool pSSL
@@ -179,7 +172,6 @@ namespace cDS_FTP
 			set
 			{
 				blnSSL = value;
-				blnReinit = true;
 			}
 		}
 		public bool pProxy
@@ -202,7 +194,6 @@ namespace cDS_FTP
 			set
 			{
 				blnSFTP = value;
-				blnReinit = true;
 			}
 		}
 
@@ -216,7 +207,6 @@ namespace cDS_FTP
 			// -1 marks that no port was set, so the server URI or the protocol default decides the
 			// port.
 			iPort = -1;
-			blnReinit = true;
 
 			blnBinaer = false;
 			blnSFTP = false;
@@ -356,8 +346,6 @@ namespace cDS_FTP
 					webReq.UsePassive = !blnModusAktiv;
 					webReq.UseBinary = blnBinaer;
 					webReq.KeepAlive = false;
-					blnReinit = false;
-
 					ftp = webReq;
 				}
 				catch (System.Exception ex)
@@ -398,8 +386,6 @@ namespace cDS_FTP
 				}
 				client.Disconnect();
 				client.Dispose();
-
-				blnReinit = false;
 			}
 			catch (System.Exception ex)
 			{
