@@ -40,11 +40,12 @@ Public Class ErrorMessageDialog
     End Sub
 
     Private Sub ButtonSendMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSendMail.Click
-        Dim dialog As New SendMailDialog
-        dialog.ShowDialog(Me)
-        ' ShowDialog blocks until SendMailDialog closes, so the check boxes hold the user's final
-        ' choices for the screenshot, default log and error log.
-        delegates.sendEmail(dialog.CheckBoxScreenshot.Checked, dialog.CheckBoxDefaultLog.Checked, dialog.CheckBoxErrorLog.Checked)
+        Using dialog As New SendMailDialog
+            dialog.ShowDialog(Me)
+            ' ShowDialog blocks until SendMailDialog closes, so the check boxes hold the user's final
+            ' choices for the screenshot, default log and error log.
+            delegates.sendEmail(dialog.CheckBoxScreenshot.Checked, dialog.CheckBoxDefaultLog.Checked, dialog.CheckBoxErrorLog.Checked)
+        End Using
     End Sub
 
     Private Sub ButtonDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDetails.Click
@@ -54,10 +55,12 @@ Public Class ErrorMessageDialog
         ' way.
         If ButtonDetails.FlatStyle = FlatStyle.Flat Then
             TextBoxDetails.Visible = False
+            ButtonDetails.FlatStyle = FlatStyle.Standard
             Me.Size = New System.Drawing.Size(Me.Size.Width, 400)
         Else
             Me.Size = New System.Drawing.Size(Me.Size.Width, 630)
             TextBoxDetails.Visible = True
+            ButtonDetails.FlatStyle = FlatStyle.Flat
         End If
 
     End Sub

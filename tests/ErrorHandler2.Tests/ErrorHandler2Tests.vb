@@ -48,6 +48,7 @@ Public Class ErrorHandler2Tests
     <Fact>
     Public Sub HandleExceptionShowsTheDialogWithItsTextsAndButtons()
         Dim seen As New List(Of String)
+        Dim detailsShown As New List(Of Boolean)
         Dim result As DialogResult = ShowAndDrive(
             Function(forms)
                 Dim dlg As Form = forms.FirstOrDefault(Function(f) TypeOf f Is ErrorMessageDialog)
@@ -59,6 +60,11 @@ Public Class ErrorHandler2Tests
                 For Each name As String In {"ButtonOK", "ButtonDetails", "ButtonSendMail", "ButtonAbort", "ButtonRetry"}
                     If Find(dlg, name).Visible Then seen.Add(name & "=" & Find(dlg, name).Text)
                 Next
+                ' The details button shows the details, and a second click hides them again.
+                For i As Integer = 1 To 2
+                    DirectCast(Find(dlg, "ButtonDetails"), Button).PerformClick()
+                    detailsShown.Add(Find(dlg, "TextBoxDetails").Visible)
+                Next
                 DirectCast(Find(dlg, "ButtonOK"), Button).PerformClick()
                 Return True
             End Function)
@@ -68,6 +74,7 @@ Public Class ErrorHandler2Tests
         Assert.Contains("System.InvalidOperationException", seen(4))
         Assert.Contains("Fehlermeldung: Die Datei konnte nicht gelesen werden.", seen(4))
         Assert.Equal({"ButtonOK=OK", "ButtonDetails=Details", "ButtonSendMail=Service-Mail senden"}, seen.Skip(5))
+        Assert.Equal({True, False}, detailsShown)
     End Sub
 
     ''' <summary>In an application domain of its own, whose config file names the fixture's SMTP server as a run's
