@@ -85,22 +85,30 @@ Public Class ErrorProcessor
 
             ' Right and Bottom equal width and height because the primary screen's bounds start at
             ' 0,0.
-            Dim bitmap As New System.Drawing.Bitmap(screenBounds.Right, screenBounds.Bottom)
-            Dim bitmapGraphic As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bitmap)
+            Using bitmap As New System.Drawing.Bitmap(screenBounds.Right, screenBounds.Bottom)
+                Using bitmapGraphic As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bitmap)
 
-            ' Device context of the whole screen (window handle 0). It is released again below.
-            Dim winHDC As Integer = GetDC(0)
-            Dim grHDC As System.IntPtr = bitmapGraphic.GetHdc
-            BitBlt(grHDC.ToInt32, 0, 0, screenBounds.Right, screenBounds.Bottom, winHDC, 0, 0, 13369376)
-            ' The HDC has to be handed back before the bitmap is used again, because the Graphics
-            ' object stays locked while it is held out.
-            bitmapGraphic.ReleaseHdc(grHDC)
-            ReleaseDC(0, winHDC)
+                    ' Device context of the whole screen (window handle 0). It is released again below.
+                    Dim winHDC As Integer = GetDC(0)
+                    Try
+                        Dim grHDC As System.IntPtr = bitmapGraphic.GetHdc
+                        Try
+                            BitBlt(grHDC.ToInt32, 0, 0, screenBounds.Right, screenBounds.Bottom, winHDC, 0, 0, 13369376)
+                        Finally
+                            ' The HDC has to be handed back before the bitmap is used again, because the Graphics
+                            ' object stays locked while it is held out.
+                            bitmapGraphic.ReleaseHdc(grHDC)
+                        End Try
+                    Finally
+                        ReleaseDC(0, winHDC)
+                    End Try
+                End Using
 
-            ' There is one fixed name per application, so each capture overwrites the last. For
-            ' example, base directory "C:\App\" and domain "App.exe" give "C:\App\App.exe.png".
-            screenshotPath = AppDomain.CurrentDomain.BaseDirectory & AppDomain.CurrentDomain.FriendlyName & ".png"
-            bitmap.Save(screenshotPath, System.Drawing.Imaging.ImageFormat.Png)
+                ' There is one fixed name per application, so each capture overwrites the last. For
+                ' example, base directory "C:\App\" and domain "App.exe" give "C:\App\App.exe.png".
+                screenshotPath = AppDomain.CurrentDomain.BaseDirectory & AppDomain.CurrentDomain.FriendlyName & ".png"
+                bitmap.Save(screenshotPath, System.Drawing.Imaging.ImageFormat.Png)
+            End Using
         Catch ex As Exception
             screenshotPath = Nothing
             Throw
@@ -536,9 +544,7 @@ Public Class ErrorProcessor
 
 
         Try
-            ' Returns at once; the outcome arrives through mailSendCompleted. Me.delegates is
-            ' overwritten on each send, so results go to the most recent caller.
-            smtp.SendAsync(mailMessage, Nothing)
+            ' Me.delegates is overwritten on each send, so results go to the most recent caller.
             Me.delegates = delegates
             ' The handler delegate is created once and reused. Each send has its own SmtpClient,
             ' so it is attached once per client.
@@ -546,14 +552,26 @@ Public Class ErrorProcessor
                 delegateMethod = New SendCompletedEventHandler(AddressOf mailSendCompleted)
             End If
             AddHandler smtp.SendCompleted, delegateMethod
+            ' Returns at once; the outcome arrives through mailSendCompleted.
+            smtp.SendAsync(mailMessage, mailMessage)
         Catch ex As Exception
             ' Only errors raised while starting the send land here. Delivery errors come through
             ' mailSendCompleted.
+            mailMessage.Dispose()
+            smtp.Dispose()
             delegates.mailFailure(ex.Message)
         End Try
     End Sub
 
     Private Sub mailSendCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+        Dim sentMessage As MailMessage = TryCast(e.UserState, MailMessage)
+        If sentMessage IsNot Nothing Then
+            sentMessage.Dispose()
+        End If
+        Dim smtpClient As SmtpClient = TryCast(sender, SmtpClient)
+        If smtpClient IsNot Nothing Then
+            smtpClient.Dispose()
+        End If
         ' e.Error is set when delivery failed; otherwise success is reported.
         If e.Error IsNot Nothing Then
             Me.delegates.mailFailure(e.Error.Message)
