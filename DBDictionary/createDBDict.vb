@@ -55,16 +55,16 @@ Public Class DataContainer
         If element Is Nothing Then
             Throw New ArgumentException("Das Elementen-Array ist Nothing.")
         End If
-        If element.Length <= count Then
+        If elements.Count + element.Length <= count Then
             Dim containsNull As Boolean = False
             Dim i As Integer
             For i = 0 To element.Length - 1
                 If Not element(i) Is Nothing Then
                     containsNull = True
-                    Exit For
+                    If Not element(i).GetType().Equals(typ) Then Exit For
                 End If
             Next
-            If (containsNull AndAlso element(i).GetType().Equals(typ)) Or Not containsNull Then
+            If (containsNull AndAlso i = element.Length) Or Not containsNull Then
                 elements.AddRange(element)
             Else
                 Throw New InvalidOperationException("Der Typ der Elemente entspricht nicht dem festgelegten Typ.")
