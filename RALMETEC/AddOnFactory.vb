@@ -31,13 +31,13 @@ Public Class AddOnFactory
         For Each type__1 As Type In types
             ' Suche alle Schnittstellen der Klasse
             Dim interfaces As Type() = type__1.GetInterfaces()
-            ' Matched by name only, so an IAddOn from any namespace counts. The first matching
-            ' type wins.
+            ' Matched by name, but abstract types and instances that are not this IAddOn are
+            ' skipped. The first matching type wins.
             For Each otType As Type In interfaces
                 ' Suche die Schnittstelle für Addon ....
-                If otType.Name = "IAddOn" Then
+                If otType.Name = "IAddOn" AndAlso Not type__1.IsAbstract Then
                     ' Klasse von IAddOn ableiten und instanzieren ..
-                    a = DirectCast(assembly.CreateInstance(type__1.FullName), IAddOn)
+                    a = TryCast(assembly.CreateInstance(type__1.FullName), IAddOn)
                     Exit For
                 End If
             Next
