@@ -129,26 +129,28 @@ Public Class Allg
                 .sProfileName = sProfile
                 .sScanner = IWR.IO.INIRead(sCfg, "SCANNER", "MODEL", "")
                 sScannerIni = ralmetec.sPathMyDoc & "\tmp\" & .sScanner & ".ini"
-                scDevice.sPort = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORT", "-1")
-                scDevice.sPortBaud = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORTBAUD", "")
-                scDevice.sPortParameter = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORTPARAMETER", "")
-                scDevice.sPortSuffix = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORTSUFFIX", "")
+                If blnHauptprofil = True Then
+                    scDevice.sPort = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORT", "-1")
+                    scDevice.sPortBaud = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORTBAUD", "")
+                    scDevice.sPortParameter = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORTPARAMETER", "")
+                    scDevice.sPortSuffix = IWR.IO.INIRead(sScannerIni, "SCANNER", "PORTSUFFIX", "")
 
-                ralmetec.bPollingBetrieb = IWR.IO.INIRead(sScannerIni, "POLLING", "MODE").ToUpper = "TRUE"
-                ralmetec.bPollMorePortsStarted = IWR.IO.INIRead(sScannerIni, "POLLING", "STARTED").ToUpper = "TRUE"
-                ralmetec.bPollFileStarted = IWR.IO.INIRead(sScannerIni, "POLLING", "FILESTARTED").ToUpper = "TRUE"
-                ralmetec.sPollPath = IWR.IO.INIRead(sScannerIni, "POLLING", "PATH")
-                ralmetec.sPollFile = IWR.IO.INIRead(sScannerIni, "POLLING", "FILE")
-                ralmetec.sPollPorts = IWR.IO.INIRead(sScannerIni, "POLLING", "PORTS")
-                ralmetec.lPollPortToPortTime = IWR.IO.INIRead(sScannerIni, "POLLING", "PORTTOPORT_WAIT", "1")
-                ralmetec.lPollIntervall = IWR.IO.INIRead(sScannerIni, "POLLING", "INTERVALL", "60")
-                ralmetec.bPollUseIntervall = IWR.IO.INIRead(sScannerIni, "POLLING", "USEINTERVALL").ToUpper = "TRUE"
+                    ralmetec.bPollingBetrieb = IWR.IO.INIRead(sScannerIni, "POLLING", "MODE").ToUpper = "TRUE"
+                    ralmetec.bPollMorePortsStarted = IWR.IO.INIRead(sScannerIni, "POLLING", "STARTED").ToUpper = "TRUE"
+                    ralmetec.bPollFileStarted = IWR.IO.INIRead(sScannerIni, "POLLING", "FILESTARTED").ToUpper = "TRUE"
+                    ralmetec.sPollPath = IWR.IO.INIRead(sScannerIni, "POLLING", "PATH")
+                    ralmetec.sPollFile = IWR.IO.INIRead(sScannerIni, "POLLING", "FILE")
+                    ralmetec.sPollPorts = IWR.IO.INIRead(sScannerIni, "POLLING", "PORTS")
+                    ralmetec.lPollPortToPortTime = IWR.IO.INIRead(sScannerIni, "POLLING", "PORTTOPORT_WAIT", "1")
+                    ralmetec.lPollIntervall = IWR.IO.INIRead(sScannerIni, "POLLING", "INTERVALL", "60")
+                    ralmetec.bPollUseIntervall = IWR.IO.INIRead(sScannerIni, "POLLING", "USEINTERVALL").ToUpper = "TRUE"
 
-                ralmetec.sPollTime1 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME1")
-                ralmetec.sPollTime2 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME2")
-                ralmetec.sPollTime3 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME3")
-                ralmetec.sPollTime4 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME4")
-                ralmetec.sPollTime5 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME5")
+                    ralmetec.sPollTime1 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME1")
+                    ralmetec.sPollTime2 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME2")
+                    ralmetec.sPollTime3 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME3")
+                    ralmetec.sPollTime4 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME4")
+                    ralmetec.sPollTime5 = IWR.IO.INIRead(sScannerIni, "POLLING", "TIME5")
+                End If
 
                 .bConditions = False
                 sFields = IWR.IO.INIRead(sCfg, "receiving_Fields")
@@ -191,13 +193,16 @@ Public Class Allg
                 End If
 
                 Dim menuItem As menu_structure
-                For Each menuItem In dicMenu.Values
-                    If menuItem.control_Name = "mnUAdminLogin" Or menuItem.control_Name = "tsUser" Then
-                        menuItem.checkboxState = CheckBoxState.CHECKED
-                    End If
-                    menuItem.checkboxState = IWR.IO.INIRead(sCfg, "MENU", menuItem.control_Name, CheckBoxState.CHECKED)
-                    dicActMenu(menuItem.control_Name) = menuItem
-                Next
+                If blnHauptprofil = True Then
+                    For Each menuItem In dicMenu.Values
+                        If menuItem.control_Name = "mnUAdminLogin" Or menuItem.control_Name = "tsUser" Then
+                            menuItem.checkboxState = CheckBoxState.CHECKED
+                        Else
+                            menuItem.checkboxState = IWR.IO.INIRead(sCfg, "MENU", menuItem.control_Name, CheckBoxState.CHECKED)
+                        End If
+                        dicActMenu(menuItem.control_Name) = menuItem
+                    Next
+                End If
 
                 .FileEnabled = IWR.IO.INIRead(sCfg, "export_file", "enabled", "0")
                 .FilePath = IWR.IO.INIRead(sCfg, "export_file", "path")
@@ -325,11 +330,13 @@ Public Class Allg
                 .appVar3_Value = IWR.IO.INIRead(sCfg, "app_var", "var3_value")
                 .appVar4_Value = IWR.IO.INIRead(sCfg, "app_var", "var4_value")
                 .appVar5_Value = IWR.IO.INIRead(sCfg, "app_var", "var5_value")
-                ralmetec.appVar1 = .appVar1_Value
-                ralmetec.appVar2 = .appVar2_Value
-                ralmetec.appVar3 = .appVar3_Value
-                ralmetec.appVar4 = .appVar4_Value
-                ralmetec.appVar5 = .appVar5_Value
+                If blnHauptprofil = True Then
+                    ralmetec.appVar1 = .appVar1_Value
+                    ralmetec.appVar2 = .appVar2_Value
+                    ralmetec.appVar3 = .appVar3_Value
+                    ralmetec.appVar4 = .appVar4_Value
+                    ralmetec.appVar5 = .appVar5_Value
+                End If
                 .appVisible1 = IWR.IO.INIRead(sCfg, "app_var", "var1_visible", "0")
                 .appVisible2 = IWR.IO.INIRead(sCfg, "app_var", "var2_visible", "0")
                 .appVisible3 = IWR.IO.INIRead(sCfg, "app_var", "var3_visible", "0")
@@ -824,7 +831,7 @@ Public Class Allg
     Private Shared Function load_ProfileCondition(ByVal sCondition As String, ByRef profilCondition As profile_structure) As Boolean
         If sCondition <> "=" Then
             Dim arr As String() = sCondition.Split(New Char() {CChar("=")})
-            If arr(1) <> "" Then
+            If arr.Length > 1 AndAlso arr(1) <> "" Then
                 If read_ConfigProfile(arr(1), False, profilCondition) = True Then
                     Return True
                 End If
@@ -1049,9 +1056,10 @@ Public Class Allg
         Dim arr() As String
         Dim iAnzSpalte As Integer = -1
         Dim iAnzZeile As Integer = -1
+        Dim sr As StreamReader = Nothing
 
         Try
-            Dim sr As New StreamReader(sFile, System.Text.Encoding.Default)
+            sr = New StreamReader(sFile, System.Text.Encoding.Default)
             Dim sZeile As String
 
             sZeile = sr.ReadLine
@@ -1087,6 +1095,8 @@ Public Class Allg
             End If
         Catch ex As Exception
             IWR.Allg.show_Message(translate.GetString("RALMETECFunctions7"), MsgBoxStyle.Critical)
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
         Return arrReturn
@@ -1614,7 +1624,7 @@ Public Class Allg
         sInhalt = sInhalt.Replace("[system.pathapplication]", ralmetec.sPathProg)
         sInhalt = sInhalt.Replace("[system.pathapplication_data]", ralmetec.sPathApp)
         sInhalt = sInhalt.Replace("[system.date_yyyymmdd]", Format(Now(), "yyyyMMdd"))
-        sInhalt = sInhalt.Replace("[system.date_yyyymmdd_hhmmss]", Format(Now(), "yyyyMMdd_hhmmss"))
+        sInhalt = sInhalt.Replace("[system.date_yyyymmdd_hhmmss]", Format(Now(), "yyyyMMdd_HHmmss"))
         sInhalt = sInhalt.Replace("[system.date]", Format(Now(), "Long Date"))
         sInhalt = sInhalt.Replace("[system.time]", Format(Now(), "Long Time"))
         sInhalt = sInhalt.Replace("[system.datetime]", Now.ToString)
@@ -1654,11 +1664,12 @@ Public Class Allg
         End If
 
 
-        If sInhalt.IndexOf("[system.character") <> -1 Then
+        Do While sInhalt.IndexOf("[system.character") <> -1
             Dim sKey As String = IWR.Allg.get_WertAusString(sInhalt, "[system.character(", ")]")
+            Dim sVorher As String = sInhalt
             sInhalt = sInhalt.Replace("[system.character(" & sKey & ")]", ChrW(CInt(sKey)))
-
-        End If
+            If sInhalt = sVorher Then Exit Do
+        Loop
 
 
         Return sInhalt
@@ -1924,7 +1935,7 @@ Public Class Allg
                         sValue = String.Format(sFormat, sValue)
                     Case 1
                         If sValue = String.Empty Then sValue = "0"
-                        Dim ch_comma As String = String.Format("{0:c}", 1.1).Substring(1, 1)
+                        Dim ch_comma As String = CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
                         Dim isComma As Integer = sValue.LastIndexOf(",")
                         Dim isDot As Integer = sValue.LastIndexOf(".")
                         If Not (isComma = -1 Or isDot = -1) Then
