@@ -136,12 +136,12 @@ Namespace RalmetecV5
 
             With gv
                 If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
-                    If dt.Columns.Count = 0 Then
+                    If .Columns.Count = 0 Then
 
                         Dim col As Object
                         For i As Integer = 0 To dt.Columns.Count - 1
 
-                            Select Case dt.Columns(i).GetType.Name
+                            Select Case dt.Columns(i).DataType.Name
                                 Case GetType(String).Name
                                     col = New DataGridViewTextBoxColumn
                                     col.valuetype = GetType(String)
@@ -149,6 +149,10 @@ Namespace RalmetecV5
                                 Case GetType(Boolean).Name
                                     col = New DataGridViewCheckBoxColumn
                                     col.valuetype = GetType(Boolean)
+
+                                Case Else
+                                    col = New DataGridViewTextBoxColumn
+                                    col.valuetype = dt.Columns(i).DataType
                             End Select
                             col.datapropertyname = dt.Columns(i).ColumnName
                             .Columns.Add(col)
@@ -211,7 +215,11 @@ Namespace RalmetecV5
 
 
 			Private Sub Ani_Starten()
-				PBoxProperty.Image = ImageProperty
+				If PBoxProperty.InvokeRequired Then
+					PBoxProperty.BeginInvoke(New MethodInvoker(AddressOf Ani_Starten))
+				Else
+					PBoxProperty.Image = ImageProperty
+				End If
 
 			End Sub
 			Private Property PBoxProperty() As PictureBox
