@@ -87,43 +87,45 @@ Partial Public Class Allg
 
             ' Port and polling settings come from a per-model file in the tmp folder under the
             ' user's documents, not from the profile file. They are written to scDevice and ralmetec
-            ' even when blnHauptprofil is False.
+            ' for the main profile only, so a condition profile leaves the main profile's in place.
             sConfig = ralmetec.sPathMyDoc & "\tmp\" & sProfileContainer.sScanner & ".ini"
+            If blnHauptprofil = True Then
 
-            ' The port read here is replaced by "-1" when scDevice.sNeedPort is exactly lower-case
-            ' "false". Any other spelling keeps the stored port.
-            scDevice.sPort = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORT", "-1")
+                ' The port read here is replaced by "-1" when scDevice.sNeedPort is exactly lower-case
+                ' "false". Any other spelling keeps the stored port.
+                scDevice.sPort = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORT", "-1")
 
-            '___________________________________________________________________________________________________________________________
-            If scDevice.sNeedPort = "false" Then
-                scDevice.sPort = "-1"
+                '___________________________________________________________________________________________________________________________
+                If scDevice.sNeedPort = "false" Then
+                    scDevice.sPort = "-1"
+                End If
+
+                scDevice.sPortBaud = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORTBAUD", "0")
+
+                scDevice.sPortParameter = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORTPARAMETER", "")
+                scDevice.sPortSuffix = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORTSUFFIX", "")
+
+                ' Polling flags are True only when the stored text is "true" in any letter case. An
+                ' empty value or any other text gives False.
+                ralmetec.bPollingBetrieb = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "MODE", "").ToUpper = "TRUE")
+                ralmetec.bPollMorePortsStarted = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "STARTED", "").ToUpper = "TRUE")
+                ralmetec.bPollFileStarted = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "FILESTARTED", "").ToUpper = "TRUE")
+                ralmetec.sPollPath = IWR_WIN.IO.INIRead(sConfig, "POLLING", "PATH", "")
+                ralmetec.sPollFile = IWR_WIN.IO.INIRead(sConfig, "POLLING", "FILE", "")
+                ralmetec.sPollPorts = IWR_WIN.IO.INIRead(sConfig, "POLLING", "PORTS", "")
+                ' These two values are strings assigned without an explicit conversion. Under Option
+                ' Strict Off, any conversion happens at run time.
+                ralmetec.lPollPortToPortTime = IWR_WIN.IO.INIRead(sConfig, "POLLING", "PORTTOPORT_WAIT", "1")
+                ralmetec.lPollIntervall = IWR_WIN.IO.INIRead(sConfig, "POLLING", "INTERVALL", "60")
+                ralmetec.bPollUseIntervall = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "USEINTERVALL", "").ToUpper = "TRUE")
+
+
+                ralmetec.sPollTime1 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME1", "")
+                ralmetec.sPollTime2 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME2", "")
+                ralmetec.sPollTime3 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME3", "")
+                ralmetec.sPollTime4 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME4", "")
+                ralmetec.sPollTime5 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME5", "")
             End If
-
-            scDevice.sPortBaud = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORTBAUD", "0")
-
-            scDevice.sPortParameter = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORTPARAMETER", "")
-            scDevice.sPortSuffix = IWR_WIN.IO.INIRead(sConfig, "SCANNER", "PORTSUFFIX", "")
-
-            ' Polling flags are True only when the stored text is "true" in any letter case. An
-            ' empty value or any other text gives False.
-            ralmetec.bPollingBetrieb = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "MODE", "").ToUpper = "TRUE")
-            ralmetec.bPollMorePortsStarted = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "STARTED", "").ToUpper = "TRUE")
-            ralmetec.bPollFileStarted = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "FILESTARTED", "").ToUpper = "TRUE")
-            ralmetec.sPollPath = IWR_WIN.IO.INIRead(sConfig, "POLLING", "PATH", "")
-            ralmetec.sPollFile = IWR_WIN.IO.INIRead(sConfig, "POLLING", "FILE", "")
-            ralmetec.sPollPorts = IWR_WIN.IO.INIRead(sConfig, "POLLING", "PORTS", "")
-            ' These two values are strings assigned without an explicit conversion. Under Option
-            ' Strict Off, any conversion happens at run time.
-            ralmetec.lPollPortToPortTime = IWR_WIN.IO.INIRead(sConfig, "POLLING", "PORTTOPORT_WAIT", "1")
-            ralmetec.lPollIntervall = IWR_WIN.IO.INIRead(sConfig, "POLLING", "INTERVALL", "60")
-            ralmetec.bPollUseIntervall = (IWR_WIN.IO.INIRead(sConfig, "POLLING", "USEINTERVALL", "").ToUpper = "TRUE")
-
-
-            ralmetec.sPollTime1 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME1", "")
-            ralmetec.sPollTime2 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME2", "")
-            ralmetec.sPollTime3 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME3", "")
-            ralmetec.sPollTime4 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME4", "")
-            ralmetec.sPollTime5 = IWR_WIN.IO.INIRead(sConfig, "POLLING", "TIME5", "")
 
 
             '___________________________________________________________________________________________________________________________
@@ -209,11 +211,12 @@ Partial Public Class Allg
             For Each menu_entry As menu_structure In dicMenu.Values
                 If menu_entry.control_Name = "mnUAdminLogin" Or menu_entry.control_Name = "tsUser" Then
                     menu_entry.checkboxState = CheckState.Indeterminate
-                End If
+                Else
 
-                ' Every menu entry gets its state from the MENU section, converted implicitly from
-                ' the stored number.
-                menu_entry.checkboxState = IWR_WIN.IO.INIRead(sProfileFullname, "MENU", menu_entry.control_Name, CStr(CheckState.Indeterminate))
+                    ' Every other menu entry gets its state from the MENU section, converted implicitly from
+                    ' the stored number.
+                    menu_entry.checkboxState = IWR_WIN.IO.INIRead(sProfileFullname, "MENU", menu_entry.control_Name, CStr(CheckState.Indeterminate))
+                End If
 
                 ' dicActMenu is assigned by control name, so entries from a previous profile are
                 ' replaced, not duplicated.
