@@ -49,10 +49,12 @@ Public Class JobsTests
             name = Allg.check_NewProfileName()
         End Using
         Assert.Equal("Kasse", name)
+        Dim q As profile_structure = Prof : q.webReqFreeUrl = "http://localhost/frei" : Prof = q
         Assert.True(Allg.writeConfigProfile(name))
         Dim p As New profile_structure
         Assert.True(Allg.readConfigProfile("Kasse", False, p))
         Assert.Equal(Prof.FieldPropertyString(1), p.FieldPropertyString(1))
+        Assert.Equal("http://localhost/frei", p.webReqFreeUrl)
     End Sub
 
     ''' <summary>Profile → export writes the profile into a zip (DotNetZip); profile → import puts it back.</summary>
