@@ -336,6 +336,7 @@ Partial Public Class Allg
             ' text is unchanged.
             cn.Text = st1 & fSel.iItem & st2
         End If
+        fSel.Dispose()
         ' This returns the same TextBox that was passed in.
         insert_Variable = cn
     End Function
@@ -375,7 +376,7 @@ Partial Public Class Allg
         sInhalt = sInhalt.Replace("[system.pathapplication]", ralmetec.sPathProg)
         sInhalt = sInhalt.Replace("[system.pathapplication_data]", ralmetec.sPathApp)
         sInhalt = sInhalt.Replace("[system.date_yyyymmdd]", Format(Now, "yyyyMMdd"))
-        sInhalt = sInhalt.Replace("[system.date_yyyymmdd_hhmmss]", Format(Now, "yyyyMMdd_hhmmss"))
+        sInhalt = sInhalt.Replace("[system.date_yyyymmdd_hhmmss]", Format(Now, "yyyyMMdd_HHmmss"))
         ' The named formats "Long Date" and "Long Time" follow the current culture, as does
         ' Now.ToString below.
         sInhalt = sInhalt.Replace("[system.date]", Format(Now, "Long Date"))
@@ -410,13 +411,14 @@ Partial Public Class Allg
         If sInhalt.IndexOf("[system.globalcounter_daily]") <> -1 Then sInhalt = sInhalt.Replace("[system.globalcounter_daily]", get_Counter(Counters.GlobalDaily))
         If sInhalt.IndexOf("[system.globalcounter_eternally]") <> -1 Then sInhalt = sInhalt.Replace("[system.globalcounter_eternally]", get_Counter(Counters.GlobalEternally))
 
-        ' Only the code read from the first "[system.character(" token is replaced, in all its
-        ' copies. "0169" parses as decimal 169 for ChrW. Non-numeric text makes CInt throw, and
-        ' nothing here catches it.
-        If sInhalt.IndexOf("[system.character") <> -1 Then
+        ' Each "[system.character(" code is replaced in turn, in all its copies. "0169" parses as
+        ' decimal 169 for ChrW. Non-numeric text makes CInt throw, and nothing here catches it.
+        Do While sInhalt.IndexOf("[system.character") <> -1
             Dim sC As String = IWR_WIN.Text.WertAusString(sInhalt, "[system.character(", ")]", False, "")
+            Dim sVorher As String = sInhalt
             sInhalt = sInhalt.Replace("[system.character(" & sC & ")]", ChrW(CInt(sC)))
-        End If
+            If sInhalt = sVorher Then Exit Do
+        Loop
 
         ' Licence-Variable abarbeiten
         Dim sLicence As String = licence.sSno
