@@ -81,7 +81,7 @@ Partial Public Class Allg
     End Function
     Public Shared Function get_isImportFileWithHeader(importFields As String) As Boolean
         Dim importFieldsArr() As String
-        Dim bWithHeader As Boolean = True 'values are strings like Google..
+        Dim bWithHeader As Boolean = False 'values are strings like Google..
         importFieldsArr = importFields.Split(CChar(","))
         For i As Integer = 0 To importFieldsArr.Length - 1
             If Val(importFieldsArr(i)) = 0 Then
@@ -414,9 +414,9 @@ Partial Public Class Allg
                         If sValue = String.Empty Then
                             sValue = "0"
                         End If
-                        ' The decimal separator is the second character of 1.1 formatted as
-                        ' currency in the current culture.
-                        Dim strSeperator As String = String.Format("{0:c}", 1.1).Substring(1, 1)
+                        ' The decimal separator is the currency decimal separator of the
+                        ' current culture.
+                        Dim strSeperator As String = NumberFormatInfo.CurrentInfo.CurrencyDecimalSeparator
 
                         'Dezimaltrennzeichen prüfen
                         Dim idxComma As Integer = sValue.LastIndexOf(",")

@@ -136,7 +136,7 @@ Public Class JobsTests
     Public Sub PolledFileIsReadSentAndShowsTheAfterSendMessage()
         Dim inDir As String = Path.Combine(_dir, "in")
         Directory.CreateDirectory(inDir)
-        File.WriteAllLines(Path.Combine(inDir, "a.csv"), {"Barcode;Menge", "4711;3", "4712;5"})
+        File.WriteAllLines(Path.Combine(inDir, "a.csv"), {"4711;3", "4712;5"})
         Dim p As profile_structure = Prof
         p.nbActionEnabled = True : p.nbActionOkMsgEnabled = True : p.nbActionOkMsg = "Fertig"
         Prof = p
@@ -310,11 +310,11 @@ Public Class JobsTests
         Return p
     End Function
 
-    ''' <summary>Data → import of a file with the header line and these rows, as the main window reads it.</summary>
+    ''' <summary>Data → import of a file of these rows (its fields are column numbers, so no header line), as the main window reads it.</summary>
     Private Function ImportRows(ParamArray lines As String()) As DataRow()
         Dim r As ralmetec_structure = Ral : r.act_dtScans = Nothing : Ral = r
         Dim csv As String = Path.Combine(_dir, "import.csv")
-        File.WriteAllLines(csv, {"Barcode;Menge"}.Concat(lines))
+        File.WriteAllLines(csv, lines)
         Using main As fMain = NewMain()
             Assert.True(CBool(Invoke(main, "main_ReceivingRecords", ReadModes.FromImportFile, "-1", csv)))
         End Using

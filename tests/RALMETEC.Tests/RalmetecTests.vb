@@ -42,7 +42,7 @@ Public Class RalmetecTests
     <Fact>
     Public Sub ImportFileRowsLandInScanTableWithCheckStatus()
         Dim f As String = TempFile(".csv")
-        File.WriteAllLines(f, {"a;b", "123;x", "abc;y"})
+        File.WriteAllLines(f, {"123;x", "abc;y"})
         Dim p As New RALMETEC.profile_structure
         p.FieldPropertyString = {
             "[import.1]|code|0|0|0|0|0|0||0|0|=|=|=|=|=|1|1|1|^[0-9]+$|0||0|[col.code]|OK|0||1|[col.state]|ERROR|0",
@@ -59,5 +59,30 @@ Public Class RalmetecTests
         Assert.Equal(2, dt.Rows.Count)
         Assert.Equal({"123", "x", "0"}, dt.Rows(0).ItemArray.Select(Function(o) o.ToString).ToArray)
         Assert.Equal({"abc", "ERROR", "3"}, dt.Rows(1).ItemArray.Select(Function(o) o.ToString).ToArray)
+    End Sub
+
+    ''' <summary>A number formatted with "#" keeps its decimal point under a culture that writes the currency symbol
+    ''' before the amount.</summary>
+    <Fact>
+    Public Sub ImportedNumberKeepsItsDecimalsUnderAnEnglishCulture()
+        Dim f As String = TempFile(".csv")
+        File.WriteAllLines(f, {"menge", "12.5"})
+        Dim p As New RALMETEC.profile_structure
+        p.FieldPropertyString = {"[import.menge]|menge|0|0|0|1|8|0|#0.00|0|0|=|=|=|=|=|1|1|0||0||0|[col.menge]|OK|0||0|[col.menge]|ERROR|0"}
+        p.FieldCount = 1
+        p.ImportTrenner = ";"
+        p.ImportFields = "menge"
+        Decl.GetField("profile").SetValue(Nothing, p)
+        Decl.GetField("translate").SetValue(Nothing, New KeyResources())
+        Dim before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Assert.True(New RALMETEC.cReceiver(New NoView()).ReceivingRecords(RALMETEC.ReadModes.FromImportFile, "-1", f, Nothing))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
+
+        Dim dt As DataTable = CType(Decl.GetField("ralmetec").GetValue(Nothing), RALMETEC.ralmetec_structure).act_dtScans
+        Assert.Equal("   12.50", dt.Rows(0)(0).ToString)
     End Sub
 End Class

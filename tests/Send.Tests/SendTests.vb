@@ -64,7 +64,7 @@ Public Class SendTests
 
     Private Function Send(name As String, scans() As String, Optional addOn As RALMETEC.AddOn = Nothing) As Boolean
         Dim p As RALMETEC.profile_structure = Load(name)
-        File.WriteAllLines(tmp & "scans.txt", {"code;menge"}.Concat(scans))
+        File.WriteAllLines(tmp & "scans.txt", scans)
         Assert.True(New RALMETEC.cReceiver(view).ReceivingRecords(RALMETEC.ReadModes.FromImportFile, "-1", tmp & "scans.txt", Nothing))
         Return New RALMETEC.cSender(view) With {.pLL = New combit.ListLabel23.ListLabel()}.Main_DataSend(SendTests.Scans, p, addOn)
     End Function
