@@ -130,6 +130,7 @@ Partial Public Class Allg
                                               }
             ' ShowDialog blocks, so the program below starts only after the message is closed.
             f.ShowDialog()
+            f.Dispose()
           End If
           If .nbActionOkAppEnabled AndAlso .nbActionOkExProg <> String.Empty Then
             exProg = replace_Variable(actDt, actProfile.nbActionOkExProg, 0)
@@ -145,6 +146,7 @@ Partial Public Class Allg
                                     .pIsError = True
                                   }
             f.ShowDialog()
+            f.Dispose()
           End If
           If .nbActionNOkAppEnabled AndAlso .nbActionNOkExProg <> String.Empty Then
             exProg = replace_Variable(actDt, actProfile.nbActionNOkExProg, 0)
@@ -197,6 +199,7 @@ Partial Public Class Allg
                                     .pIsError = False
                                   }
         f.ShowDialog()
+        f.Dispose()
       Else
         Dim f As New frmHandledErrorMessage() With {
                                     .pMsgHead = translate.GetString("fMain_SendTo12"),
@@ -205,6 +208,7 @@ Partial Public Class Allg
                                     .pIsError = True
                                   }
         f.ShowDialog()
+        f.Dispose()
       End If
     End If
   End Sub
@@ -214,10 +218,11 @@ Partial Public Class Allg
   Public Shared Function WinServiceStatus(serviceName As String) As ServiceProcess.ServiceControllerStatus
     'http://msdn.microsoft.com/en-us/library/system.serviceprocess.servicecontrollerstatus(v=vs.110).aspx
     Try
-      Dim sc1 As New ServiceController(serviceName)
-      ' After an exception the function ends without a Return, so the caller gets 0, which is not
-      ' a named status.
-      Return sc1.Status
+      Using sc1 As New ServiceController(serviceName)
+        ' After an exception the function ends without a Return, so the caller gets 0, which is not
+        ' a named status.
+        Return sc1.Status
+      End Using
     Catch ex As Exception
       errorLogger.Error("WinServiceStatus", ex)
     End Try
@@ -225,20 +230,22 @@ Partial Public Class Allg
 
   Public Shared Function WinServiceStart(serviceName As String) As Boolean
     Try
-      Dim sc1 As New ServiceController(serviceName)
-      ' Any state other than stopped or stop pending is stopped first, so this also restarts a
-      ' running service.
-      If sc1.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Or sc1.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then
-        sc1.Start()
-      Else
-        sc1.Stop()
-        ' If the service is not stopped within 10 seconds, WaitForStatus throws and the function
-        ' returns False. True only means a start was requested, not that the service is running.
-        sc1.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(10))
-        sc1.Start()
-      End If
+      Using sc1 As New ServiceController(serviceName)
+        ' Any state other than stopped or stop pending is stopped first, so this also restarts a
+        ' running service.
+        If sc1.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then sc1.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(10))
+        If sc1.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Then
+          sc1.Start()
+        Else
+          sc1.Stop()
+          ' If the service is not stopped within 10 seconds, WaitForStatus throws and the function
+          ' returns False. True only means a start was requested, not that the service is running.
+          sc1.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(10))
+          sc1.Start()
+        End If
 
-      Return True
+        Return True
+      End Using
     Catch ex As Exception
       errorLogger.Error("WinServiceStart", ex)
       Return False
@@ -247,10 +254,11 @@ Partial Public Class Allg
 
   Public Shared Function WinServiceStop(serviceName As String) As Boolean
     Try
-      Dim sc1 As New ServiceController(serviceName)
-      ' Stop is only requested. True does not mean the service has already stopped.
-      sc1.Stop()
-      Return True
+      Using sc1 As New ServiceController(serviceName)
+        ' Stop is only requested. True does not mean the service has already stopped.
+        sc1.Stop()
+        Return True
+      End Using
     Catch ex As Exception
       errorLogger.Error("WinServiceStop", ex)
       Return False
