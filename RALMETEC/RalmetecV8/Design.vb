@@ -32,8 +32,8 @@ Public Class Design
     Dim item As ListViewItem = Nothing
     Dim col() As Boolean
     If blnReset Then lv.Clear()
-    ReDim col(dt.Columns.Count - 1)
-    Dim iColCount As Integer = dt.Columns.Count - 1
+    ReDim col(If(dt Is Nothing, 0, dt.Columns.Count) - 1)
+    Dim iColCount As Integer = If(dt Is Nothing, 0, dt.Columns.Count) - 1
     ' With a status column, the last column holds the image index per row and is not shown. CInt
     ' throws if that value is not numeric.
     If withStatusCol Then
@@ -186,7 +186,11 @@ Public Class Design
     Private AniImage As Bitmap
 
     Private Sub Ani_Starten()
-      PBoxProperty.Image = ImageProperty
+      If PBoxProperty.InvokeRequired Then
+        PBoxProperty.Invoke(New MethodInvoker(AddressOf Ani_Starten))
+      Else
+        PBoxProperty.Image = ImageProperty
+      End If
     End Sub
 
     Private Property PBoxProperty As PictureBox
