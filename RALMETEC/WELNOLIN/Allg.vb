@@ -1002,6 +1002,7 @@ Public Class Allg
             End Get
             Set(ByVal value As String)
                 pFileInfo = New FileInfo(value)
+                ResetRights()
                 InitializeRights()
             End Set
         End Property
@@ -1069,7 +1070,8 @@ Public Class Allg
             ' are combined, so one Allow from any of them is enough unless some rule denies.
             For i As Int32 = 0 To accessRules.Count - 1
                 Dim rule As FileSystemAccessRule = DirectCast(accessRules.Item(i), FileSystemAccessRule)
-                If pUser.User.Equals(rule.IdentityReference) Then
+                If pUser.User.Equals(rule.IdentityReference) AndAlso
+                    (rule.PropagationFlags And PropagationFlags.InheritOnly) = PropagationFlags.None Then
                     For Each right As String In [Enum].GetNames(GetType(FileSystemRights))
                         If Contains(right, rule) Then
                             If AccessControlType.Deny = rule.AccessControlType Then
@@ -1089,7 +1091,8 @@ Public Class Allg
             For i As Int32 = 0 To groups.Count - 1
                 For j As Int32 = 0 To accessRules.Count - 1
                     Dim rule As FileSystemAccessRule = DirectCast(accessRules.Item(j), FileSystemAccessRule)
-                    If groups.Item(i).Equals(rule.IdentityReference) Then
+                    If groups.Item(i).Equals(rule.IdentityReference) AndAlso
+                        (rule.PropagationFlags And PropagationFlags.InheritOnly) = PropagationFlags.None Then
                         For Each right As String In [Enum].GetNames(GetType(FileSystemRights))
                             If Contains(right, rule) Then
                                 If AccessControlType.Deny = rule.AccessControlType Then
