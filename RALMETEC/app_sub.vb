@@ -401,7 +401,7 @@ Public Structure profile_structure
             Dim r1 As DataRow = t1.Rows(row)
             Dim r2 As DataRow = t2.Rows(row)
             For col As Integer = 0 To t1.Columns.Count - 1
-                If r1(col) <> r2(col) Then
+                If IsDBNull(r1(col)) <> IsDBNull(r2(col)) OrElse (Not IsDBNull(r1(col)) AndAlso r1(col) <> r2(col)) Then
                     equal = False
                 End If
             Next
