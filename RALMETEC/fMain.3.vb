@@ -548,6 +548,8 @@ Partial Public Class fMain
         Call show_Skin(Not mnVExtended.Checked)
     End Sub
 
+    Private _notifyAnimIcon As System.Drawing.Icon = Nothing
+
     Private Sub NotifyTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NotifyTimer.Tick
         ' m cycles through 1 to 11, so each tick shows the next of NI_1.ico to NI_11.ico from the
         ' Images folder.
@@ -558,8 +560,13 @@ Partial Public Class fMain
             m = 1
         End If
 
-        Me.NotifyIcon1.Icon = New System.Drawing.Icon(ralmetec.sPathProg & "\Images\NI_" & m.ToString & ".ico")
+        Dim oldAnimIcon As System.Drawing.Icon = _notifyAnimIcon
+        _notifyAnimIcon = New System.Drawing.Icon(ralmetec.sPathProg & "\Images\NI_" & m.ToString & ".ico")
+        Me.NotifyIcon1.Icon = _notifyAnimIcon
         Me.Icon = Me.NotifyIcon1.Icon
+        If oldAnimIcon IsNot Nothing Then
+            oldAnimIcon.Dispose()
+        End If
     End Sub
 
     ' App Maximieren, wenn Linksklick auf NotifyIcon1
