@@ -118,19 +118,19 @@ Partial Public Class fMain
                             ' While the send action button is shown, the record stays in
                             ' act_dtScans for that button. Otherwise it is sent at once.
                             If Not profile.viewExAction2 Then
+                                Dim bSent As Boolean = True
                                 If profile.viewGoSave Then
                                     ' Daten senden
-                                    mySender.Main_DataSend(modDeclarations.ralmetec.act_dtScans, profile, _AddOn)
+                                    bSent = mySender.Main_DataSend(modDeclarations.ralmetec.act_dtScans, profile, _AddOn)
                                 End If
 
-                                ' Clearing here depends on viewGoDel alone. The result of the send
-                                ' does not decide it.
-                                If profile.viewGoDel Then
+                                ' Clearing here depends on viewGoDel and on a successful send.
+                                If profile.viewGoDel And bSent Then
                                     modDeclarations.ralmetec.act_dtScans.Clear()
                                 End If
 
                                 ' DO AFTER Action
-                                If profile.viewGoSave Then Allg.doAction_AfterSend(profile, modDeclarations.ralmetec.act_dtScans, True)
+                                If profile.viewGoSave Then Allg.doAction_AfterSend(profile, modDeclarations.ralmetec.act_dtScans, bSent)
                             End If
                         End If
 
@@ -618,7 +618,7 @@ Partial Public Class fMain
                     ' cmdAct2 is hidden, but its height is still added further down, so it is
                     ' taken off here first.
                     actShowAll = actShowAll - actHeight
-                    ' Each enabled destination adds a fixed 36 px and takes cmdAct2's size, so
+                    ' Each enabled destination adds its own height and takes cmdAct2's size, so
                     ' cmdAct2 must already have its new height. Example at size 0 with actions 1
                     ' and 2 and three destinations: 20 - 36 + 108 + 36 + 36 = 164.
                     actShowAll = actShowAll + set_Menu_ActionSingleDestinations(cmdDestFile, .FileEnabled)
@@ -718,8 +718,8 @@ Partial Public Class fMain
 
     End Sub 
     ''' <summary>
-    ''' Returns the height a destination button adds to the action panel: 36 when shown, 0 when
-    ''' hidden.
+    ''' Returns the height a destination button adds to the action panel: its height when shown, 0
+    ''' when hidden.
     ''' </summary>
     Private Function set_Menu_ActionSingleDestinations(cn As Button, enable As Boolean) As Integer
         set_Menu_ActionSingleDestinations = 0
@@ -729,7 +729,7 @@ Partial Public Class fMain
             cn.Dock = DockStyle.Top
             cn.Visible = True
 
-            set_Menu_ActionSingleDestinations = 36
+            set_Menu_ActionSingleDestinations = cn.Height
         Else
             cn.Visible = False
         End If

@@ -106,6 +106,25 @@ Public Class JobsTests
         Assert.Equal({"123", "5"}, Ral.last_dtScans.Rows(0).ItemArray.Take(2).Select(Function(o) o.ToString()))
     End Sub
 
+    ''' <summary>Data → new row sent at once: when the send fails, the row stays to be sent again.</summary>
+    <Fact>
+    Public Sub ManualEntryWhoseSendFailsIsKept()
+        File.WriteAllText(Path.Combine(_dir, "blocked"), "")
+        Dim p As profile_structure = Prof
+        p.appHID = True : p.appWindowsActive = False : p.viewExAction2 = False : p.viewGoSave = True : p.viewGoDel = True
+        p.FileEnabled = True : p.FilePath = _dir & "\blocked\" : p.FileName = "scans.csv"
+        Prof = p
+        Using main As fMain = NewMain()
+            Using New Answers(Sub(f)
+                                  Box(f, "txtMan1").Text = "123" : Box(f, "txtMan2").Text = "5"
+                                  CType(Member(f, "cmdOk"), Button).PerformClick()
+                              End Sub, Sub(f) f.Close(), Sub(f) f.Close(), Sub(f) f.Close())
+                Invoke(main, "open_ManBooking", False, -1)
+            End Using
+        End Using
+        Assert.Equal({"123", "5"}, Ral.act_dtScans.Rows(0).ItemArray.Take(2).Select(Function(o) o.ToString()))
+    End Sub
+
     ''' <summary>View → app variables: a mandatory variable beyond the fifth is asked for, refused
     ''' while empty, and the entered value is kept and written to the profile.</summary>
     <Fact>
