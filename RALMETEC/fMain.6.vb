@@ -110,13 +110,14 @@ Partial Class fMain
             dr(0) = "Com " & arPorts(i)
             ' Ports are opened only in event mode. Otherwise each row just reads "Waiting...".
             If modDeclarations.scDevice.bWithEvents Then
-                pollDeviceList.Add(New Scanner(RalmetecV8.Allg.loadScanner(modDeclarations.profile.sScanner)))
-                ' pollDeviceList(i) is the scanner added just above only while the list is empty
-                ' when this method starts.
-                AddHandler pollDeviceList(i).ScanEvent, AddressOf Delegated_Scan_Event
+                Dim oPollScanner As New Scanner(RalmetecV8.Allg.loadScanner(modDeclarations.profile.sScanner))
+                pollDeviceList.Add(oPollScanner)
+                ' oPollScanner is the scanner added just above, whatever the list held
+                ' when this method started.
+                AddHandler oPollScanner.ScanEvent, AddressOf Delegated_Scan_Event
                 ' A failed connect is logged and marked in the row. The loop still continues with
                 ' the remaining ports.
-                If Not pollDeviceList(i).connect_scanner(arPorts(i), CInt(modDeclarations.scDevice.sPortBaud), modDeclarations.scDevice.sPortSuffix, modDeclarations.scDevice.sPortParameter, modDeclarations.scDevice.bWithEvents, True) Then
+                If Not oPollScanner.connect_scanner(arPorts(i), CInt(modDeclarations.scDevice.sPortBaud), modDeclarations.scDevice.sPortSuffix, modDeclarations.scDevice.sPortParameter, modDeclarations.scDevice.bWithEvents, True) Then
                     SetLog(modDeclarations.translate.GetString("fMain_Log14"))
                     dr(1) = Format(Now, "HH:mm") & " Init failed!"
                 Else
@@ -260,11 +261,16 @@ Partial Class fMain
         _SetLog(sText)
     End Sub
 
+    Private icNotifyBusyLoaded As Icon = Nothing
+
     Public Sub SetNotify(ByVal eMode As fMain.NotifyState, ByVal sMsg As String) Implements IViewRefresh.SetNotify
         ' Busy swaps the tray icon. NotBusy only shows the balloon and leaves the icon as it is.
         Select Case eMode
             Case fMain.NotifyState.Busy
-                NotifyIcon1.Icon = New Icon(modDeclarations.ralmetec.sPathProg & "\Images\ralmetec_16_32_48_busy.ico")
+                If icNotifyBusyLoaded Is Nothing Then
+                    icNotifyBusyLoaded = New Icon(modDeclarations.ralmetec.sPathProg & "\Images\ralmetec_16_32_48_busy.ico")
+                End If
+                NotifyIcon1.Icon = icNotifyBusyLoaded
             Case fMain.NotifyState.NotBusy
                 NotifyIcon1.ShowBalloonTip(2, "Scanner " & modDeclarations.scDevice.sScannerName, sMsg, ToolTipIcon.Info)
         End Select
