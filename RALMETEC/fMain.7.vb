@@ -52,10 +52,10 @@ Partial Public Class fMain
 
     ''' <summary>
     ''' Handling this event suppresses the default Windows Forms error dialog, and the UI thread
-    ''' keeps running. Only the message is logged, not the stack trace.
+    ''' keeps running. The full exception, including the stack trace, is logged.
     ''' </summary>
     Private Sub OnThreadException(sender As Object, e As Threading.ThreadExceptionEventArgs)
-        logger.ErrorFormat("{0}:{1}: {2}", Me.GetType(), MethodBase.GetCurrentMethod(), "Error in Sub New (OnThreadException):" & e.Exception.Message)
+        logger.ErrorFormat("{0}:{1}: {2}", Me.GetType(), MethodBase.GetCurrentMethod(), "Error in Sub New (OnThreadException):" & e.Exception.ToString)
     End Sub
 
     ''' <summary>
