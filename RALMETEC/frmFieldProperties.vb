@@ -77,6 +77,7 @@ Public Class frmFieldProperties
 			Me.txtDeVariable.Text = frmVariable.iItem
 			blnChanges = True
 		End If
+		frmVariable.Dispose()
 	End Sub
 
 	Private Sub cmdDeFormat_Click(sender As Object, e As EventArgs) Handles cmdDeFormat.Click
@@ -89,6 +90,7 @@ Public Class frmFieldProperties
 			Call set_TestWert()
 			Call test_entries()
 		End If
+		frmVariable.Dispose()
 	End Sub
 
     Private Sub txtDeVariable_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDeVariable.KeyPress
@@ -122,6 +124,7 @@ Public Class frmFieldProperties
 			Me.txtDeCheck.Text = frmVariable.iItem
 			blnChanges = True
 		End If
+		frmVariable.Dispose()
 	End Sub
 	Private Sub cmdDeCheckVar2_Click(sender As Object, e As EventArgs) Handles cmdDeCheckVar2.Click
 		Dim frmVariable As New frmVariables()
@@ -131,6 +134,7 @@ Public Class frmFieldProperties
 			Me.txtDeCheckOk_Column.Text = frmVariable.iItem
 			blnChanges = True
 		End If
+		frmVariable.Dispose()
 	End Sub
 	Private Sub cmdDeCheckVar3_Click(sender As Object, e As EventArgs) Handles cmdDeCheckVar3.Click
 		Dim frmVariable As New frmVariables()
@@ -140,6 +144,7 @@ Public Class frmFieldProperties
 			Me.txtDeCheckNotOk_Column.Text = frmVariable.iItem
 			blnChanges = True
 		End If
+		frmVariable.Dispose()
 	End Sub
 
 	Private Sub init_Controls()
@@ -367,7 +372,7 @@ Public Class frmFieldProperties
 				If rbDeSubstringPos.Checked Then
 
                     Dim myLength As Integer
-                    myLength = CInt(txtDeSubstringLen.Text)
+                    If txtDeSubstringLen.Text = "" Then myLength = strTestWert.Length Else myLength = CInt(txtDeSubstringLen.Text)
 
                     ' If the value is too short for start plus length, the rest from the start
                     ' position is taken. For "abcdef": Von 3 and Len 2 give "cd", while Von 5 and
