@@ -24,6 +24,7 @@ Public Class frmFileTemplate
         newToolTip.SetToolTip(cmdHVar, translate.GetString("Allg_InsertVar"))
         newToolTip.SetToolTip(cmdBVar, translate.GetString("Allg_InsertVar"))
         newToolTip.SetToolTip(cmdPVar, translate.GetString("Allg_InsertVar"))
+        AddHandler Me.Disposed, Sub(s, ev) newToolTip.Dispose()
     End Sub
     Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdOk.Click
         Me.Close()
