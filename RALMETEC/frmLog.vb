@@ -14,8 +14,10 @@ Public Class frmLog
     ''' </summary>
     Private Sub frmLog_FormClosing(sender As Object,
                                    e As FormClosingEventArgs) Handles MyBase.FormClosing
-        e.Cancel = True
-        Me.Visible = False
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Visible = False
+        End If
         logger.DebugFormat("{0}:{1}: {2}", Me.GetType, System.Reflection.MethodBase.GetCurrentMethod, "End")
     End Sub
 
