@@ -79,6 +79,7 @@ Public Class frmManuallyBooking
             ' to the next field.
             If _HidMode = True Then
 
+                Me.Validate()
                 do_Action()
             Else
                 SendKeys.Send("{TAB}")
