@@ -185,9 +185,9 @@ Public Class uc_DE_Fields
 
 				'--- Spaltenname (immer pruefen auf Eindeutigkeit)
 				s = RalmetecV8.Allg.get_FieldProperty(fForm.FieldProperties, FeldProperty.Header)
-				' With isNewField False, one matching entry is tolerated, so a header left at its
-				' current name keeps it.
-				s = check_DoppelterFeldname(s, False)
+				' A header left at its current name tolerates one matching entry (the item itself);
+				' a changed header must not match any entry.
+				s = check_DoppelterFeldname(s, s.ToLower <> item.text.ToLower)
 				item.properties = RalmetecV8.Allg.set_FieldProperty(fForm.FieldProperties, FeldProperty.Header, s)
 
 				' Write first so the rebuild reads the edited properties. The rebuild takes
@@ -197,6 +197,7 @@ Public Class uc_DE_Fields
 				show_activeListbox()
 
 			End If
+			fForm.Dispose()
 
 		End If
 
