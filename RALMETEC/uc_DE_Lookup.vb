@@ -97,8 +97,13 @@ Public Class uc_DE_Lookup
             rbServer.Checked = .lkServerMode
             rbFile.Checked = Not .lkServerMode
             ' If the stored type selects a different item, the type handler runs again and resets
-            ' rbServer/rbFile from that type's needs, overriding the two lines above.
+            ' rbServer/rbFile from that type's needs. The stored mode is set again below when the
+            ' type lets the user choose.
             cboDB.Text = .lkType
+            If Not (conParam.NeedsServerAdress Xor conParam.NeedsFilePath) Then
+                rbServer.Checked = .lkServerMode
+                rbFile.Checked = Not .lkServerMode
+            End If
             cboAuth.Text = .lkAuth
             txtUser.Text = .lkUser
             txtFile.Text = .lkFile
@@ -230,6 +235,7 @@ Public Class uc_DE_Lookup
         Dim myCursor As New RalmetecV8.Allg.HourGlass
         Dim dataT As DataTable
         Dim keyvalue As String
+        Dim connOpened As Boolean = False
         myCursor.Enabled = False
 
         If txtView.Text = "" Then
@@ -243,7 +249,8 @@ Public Class uc_DE_Lookup
             myCursor.Enabled = True
             set_ConParam()
             ' dataT stays Nothing if the connection does not open.
-            If dbCon.openConn(conParam) = True Then dataT = dbCon.readData(txtTable.Text, txtKey.Text, keyvalue, txtView.Text)
+            connOpened = dbCon.openConn(conParam)
+            If connOpened = True Then dataT = dbCon.readData(txtTable.Text, txtKey.Text, keyvalue, txtView.Text)
             myCursor.Enabled = False
             ' Checked before the Nothing test, so a failed open shows the connection's own
             ' message, not the "no data" text.
@@ -273,10 +280,11 @@ Public Class uc_DE_Lookup
                 sb.Append(",")
             Next
             IWR_WIN.Windows.Forms.Message_Box(sb.ToString, MsgBoxStyle.Information, "Meldung", "", "", False)
-            dbCon.closeConn()
         Catch ex As Exception
             myCursor.Enabled = False
             IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("Err_Allg"), ex.Message), MsgBoxStyle.Critical, "Meldung", "", "", False)
+        Finally
+            If connOpened = True Then dbCon.closeConn()
         End Try
     End Sub
 
@@ -352,7 +360,8 @@ Public Class uc_DE_Lookup
         With Me.OpenFileDialog1
             ' The start folder comes from the resolved path, so variables in txtFile are expanded
             ' first.
-            .InitialDirectory = System.IO.Path.GetDirectoryName(RalmetecV8.Allg.replace_Variable(ralmetec.act_dtScans, txtFile.Text, -1))
+            Dim resolvedPath As String = RalmetecV8.Allg.replace_Variable(ralmetec.act_dtScans, txtFile.Text, -1)
+            If Not String.IsNullOrEmpty(resolvedPath) Then .InitialDirectory = System.IO.Path.GetDirectoryName(resolvedPath)
             .CheckFileExists = True
             .FileName = ""
             .Filter = ""
