@@ -96,7 +96,8 @@ Public Class uc_DS_Excel
         With FolderBrowserDialog1
             ' Opens the picker on the folder part of the resolved path: a resolved "C:\Scans\"
             ' gives "C:\Scans".
-            .SelectedPath = IO.Path.GetDirectoryName(replace_Variable(ralmetec.act_dtScans, txtPfad.Text, -1))
+            Dim sResolved As String = replace_Variable(ralmetec.act_dtScans, txtPfad.Text, -1)
+            If Not String.IsNullOrWhiteSpace(sResolved) Then .SelectedPath = IO.Path.GetDirectoryName(sResolved)
 
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 txtPfad.Text = .SelectedPath
