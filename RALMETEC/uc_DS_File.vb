@@ -108,22 +108,23 @@ Public Class uc_DS_File
 
     End Sub
     Private Sub show_subForm()
-        Dim frm As New frmFileTemplate
+        Using frm As New frmFileTemplate
 
-        frm.TextBox1.Text = profile.FileFormat_V_top
-        frm.TextBox2.Text = profile.FileFormat_V_body
-        frm.TextBox3.Text = profile.FileFormat_V_bottom
-        frm.ShowDialog()
+            frm.TextBox1.Text = profile.FileFormat_V_top
+            frm.TextBox2.Text = profile.FileFormat_V_body
+            frm.TextBox3.Text = profile.FileFormat_V_bottom
+            frm.ShowDialog()
 
-        ' Template texts are written straight to the profile, not through write_changes, and only
-        ' when the dialog reports changes.
-        If Not frm.pChanges Then Return
+            ' Template texts are written straight to the profile, not through write_changes, and only
+            ' when the dialog reports changes.
+            If Not frm.pChanges Then Return
 
-        With profile
-            .FileFormat_V_top = frm.TextBox1.Text
-            .FileFormat_V_body = frm.TextBox2.Text
-            .FileFormat_V_bottom = frm.TextBox3.Text
-        End With
+            With profile
+                .FileFormat_V_top = frm.TextBox1.Text
+                .FileFormat_V_body = frm.TextBox2.Text
+                .FileFormat_V_bottom = frm.TextBox3.Text
+            End With
+        End Using
 
     End Sub
     Private Sub cmdDSVorlage_Click(sender As Object, e As EventArgs) Handles cmdDSVorlage.Click
