@@ -149,13 +149,14 @@ Public Class uc_DS_IdentCloud
 
     Private Sub setVar(cn As DataGridView)
         Try
-            Dim oform As New frmVariables
-            oform.iSection = "STANDARD" 'Section selectien
-            oform.ShowDialog()
-            If oform.iOkPressed Then
-                ' Overwrites the whole cell with the chosen variable.
-                cn.CurrentCell.Value = oform.iItem
-            End If
+            Using oform As New frmVariables
+                oform.iSection = "STANDARD" 'Section selectien
+                oform.ShowDialog()
+                If oform.iOkPressed Then
+                    ' Overwrites the whole cell with the chosen variable.
+                    cn.CurrentCell.Value = oform.iItem
+                End If
+            End Using
         Catch ex As Exception
 
         End Try
@@ -171,7 +172,8 @@ Public Class uc_DS_IdentCloud
     Private Sub cmdDsPath_Click(sender As Object, e As EventArgs) Handles cmdDsPath.Click
         With FolderBrowserDialog1
             ' The stored path ends in a file pattern, so only its folder part seeds the dialog.
-            .SelectedPath = System.IO.Path.GetDirectoryName(replace_Variable(modDeclarations.ralmetec.act_dtScans, mediaPathTextBox.Text, -1))
+            Dim sResolved As String = replace_Variable(modDeclarations.ralmetec.act_dtScans, mediaPathTextBox.Text, -1)
+            If Not String.IsNullOrWhiteSpace(sResolved) Then .SelectedPath = System.IO.Path.GetDirectoryName(sResolved)
             If .ShowDialog = DialogResult.OK Then
                 mediaPathTextBox.Text = .SelectedPath
                 If mediaPathTextBox.Text <> "" Then
