@@ -108,11 +108,13 @@ Partial Public Class uc_DS_Keyboard
         Call set_ActControl(lst)
 
         With Me.lvFelderVfg
-            ' Expects lvFelderVfg to hold at least three rows. Each time a target list gains
-            ' focus, the third row becomes selected and focused, so the add button and a
-            ' double-click then act on that row.
-            .Items(2).Selected = True
-            .Items(2).Focused = True
+            ' When no row is selected and lvFelderVfg holds at least three rows, the third row
+            ' becomes selected and focused, so the add button and a double-click then act on
+            ' that row. A row the user already chose stays selected.
+            If .SelectedItems.Count = 0 AndAlso .Items.Count > 2 Then
+                .Items(2).Selected = True
+                .Items(2).Focused = True
+            End If
         End With
     End Sub
 
@@ -128,8 +130,9 @@ Partial Public Class uc_DS_Keyboard
 
     End Sub
     Private Sub txtWait_Validated(sender As Object, e As EventArgs) Handles txtWait.Validated
-        ' CDbl parses with the current culture, and points are turned into commas before it runs,
-        ' e.g. "2.5" becomes "2,5". Text that is not numeric makes CDbl throw.
+        ' Parsing uses the current culture, and points are turned into commas before it runs,
+        ' e.g. "2.5" becomes "2,5". Text that is not numeric is rejected like an out-of-range value.
+        Dim wert As Double
         Me.txtWait.Text = Me.txtWait.Text.Replace(".", ",")
         If Me.txtWait.Text.Trim = "" Then
             Me.txtWait.Text = "0"
@@ -137,7 +140,7 @@ Partial Public Class uc_DS_Keyboard
 
         ' Only values in (0, 60] pass. Empty text was set to "0" above, so it fails here and ends
         ' as "1".
-        If CDbl(Me.txtWait.Text) <= 0 Or CDbl(Me.txtWait.Text) > 60 Then
+        If Not Double.TryParse(Me.txtWait.Text, wert) OrElse wert <= 0 OrElse wert > 60 Then
             Call Message_Box(translate.GetString("uc_DS_Keyboard8"), MsgBoxStyle.Critical, "Meldung", "", "", False)
             Me.txtWait.Text = "1"
         End If
