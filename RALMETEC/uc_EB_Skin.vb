@@ -103,24 +103,31 @@ Public Class uc_EB_Skin
             ' A missing image name keeps the designer's default icon. An unknown name also keeps
             ' it, through getImage.
             If .viewExAction1Image IsNot Nothing Then
+                ActPic1.Tag = .viewExAction1Image
                 ActPic1.Image = getImage(.viewExAction1Image, ActPic1.Image)
             End If
             If .viewExAction2Image IsNot Nothing Then
+                ActPic2.Tag = .viewExAction2Image
                 ActPic2.Image = getImage(.viewExAction2Image, ActPic2.Image)
             End If
             If .viewExAction3Image IsNot Nothing Then
+                ActPic3.Tag = .viewExAction3Image
                 ActPic3.Image = getImage(.viewExAction3Image, ActPic3.Image)
             End If
             If .viewExAction4Image IsNot Nothing Then
+                ActPic4.Tag = .viewExAction4Image
                 ActPic4.Image = getImage(.viewExAction4Image, ActPic4.Image)
             End If
             If .viewExAction5Image IsNot Nothing Then
+                ActPic5.Tag = .viewExAction5Image
                 ActPic5.Image = getImage(.viewExAction5Image, ActPic5.Image)
             End If
             If .viewExAction6Image IsNot Nothing Then
+                ActPic6.Tag = .viewExAction6Image
                 ActPic6.Image = getImage(.viewExAction6Image, ActPic6.Image)
             End If
             If .viewExAction7Image IsNot Nothing Then
+                ActPic7.Tag = .viewExAction7Image
                 ActPic7.Image = getImage(.viewExAction7Image, ActPic7.Image)
             End If
 
@@ -224,6 +231,7 @@ Public Class uc_EB_Skin
         ImagePickForm.ShowDialog()
         ActPic.Tag = ImagePickForm.Image
         ActPic.Image = getImage(ImagePickForm.Image, ActPic.Image)
+        ImagePickForm.Dispose()
         ' The pick is written to the profile at once, without waiting for Validated.
         write_changes()
     End Sub

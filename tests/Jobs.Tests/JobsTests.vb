@@ -125,6 +125,17 @@ Public Class JobsTests
         Assert.Equal({"123", "5"}, Ral.act_dtScans.Rows(0).ItemArray.Take(2).Select(Function(o) o.ToString()))
     End Sub
 
+    ''' <summary>Profile → design: the action icons the profile names stay when the panel saves.</summary>
+    <Fact>
+    Public Sub DesignPanelKeepsTheStoredActionIcons()
+        Dim p As profile_structure = Prof : p.viewExAction1Image = "Ok" : Prof = p
+        Using panel As New uc_EB_Skin
+            panel.Init_Controls()
+            Invoke(panel, "write_changes")
+        End Using
+        Assert.Equal("Ok", Prof.viewExAction1Image)
+    End Sub
+
     ''' <summary>View → app variables: a mandatory variable beyond the fifth is asked for, refused
     ''' while empty, and the entered value is kept and written to the profile.</summary>
     <Fact>
