@@ -178,10 +178,11 @@ Public Class uc_Language
         ralmetec.sLanguage = cboLanguage.SelectedValue.ToString
 
         ' sLanguage is stored before the event, so it stays changed even when a handler throws.
-        ' The exception is swallowed.
+        ' The exception is shown to the user.
         Try
             RaiseEvent Ev_LanguageChanged()
-        Catch
+        Catch ex As Exception
+            IWR_WIN.Windows.Forms.Message_Box(String.Format(translate.GetString("Err_Allg"), ex.Message), MsgBoxStyle.Critical, "Meldung", "", "", False)
         End Try
 
 
