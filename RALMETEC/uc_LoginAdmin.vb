@@ -180,7 +180,7 @@ Public Class uc_LoginAdmin
         Dim sQuestion As String = IWR_ALLG_WIN.IWR_WIN.IO.INIRead(sIni, "ADMIN", "QUESTION", translate.GetString("KeineFrageHinterlegt"))
         Dim sAnswer As String = IWR_ALLG_WIN.IWR_WIN.IO.INIRead(sIni, "ADMIN", "ANSWER", "")
 
-        If IWR_ALLG_WIN.IWR_WIN.Windows.Forms.Input_Box(sQuestion, translate.GetString("uc_Login3"), "", "", False, False).ToLower = sAnswer.ToLower Then
+        If sAnswer <> "" AndAlso IWR_ALLG_WIN.IWR_WIN.Windows.Forms.Input_Box(sQuestion, translate.GetString("uc_Login3"), "", "", False, False).ToLower = sAnswer.ToLower Then
 
             pnPassword.Visible = True
             txtPwNew.Focus()
