@@ -91,9 +91,6 @@ Public Class uc_ScanTest
 
         setScanner()
 
-        'add eventhandler for scanevent and for datalogic eventing we need a delegate
-        AddHandler _Scanner.ScanEvent, AddressOf Delegated_Scan_Event
-
         Me.Dock = DockStyle.Fill
         bBusy = False
     End Sub
@@ -220,11 +217,21 @@ Public Class uc_ScanTest
     End Sub
 
     Private Sub setScanner()
+        If _Scanner IsNot Nothing Then
+            RemoveHandler _Scanner.ScanEvent, AddressOf Delegated_Scan_Event
+            _Scanner.close_scanner(scDevice.bWithEvents)
+            If bPortOpen Then
+                cmdReceive.Text = "Connect"
+                bPortOpen = False
+            End If
+        End If
         Dim p1 As String = scDevice.sScannerModel
         setScannerDevice(p1)
         set_Controls(p1)
         _Scanner = Nothing
         _Scanner = New Scanner(loadScanner(scDevice.sScannerModel))
+        'add eventhandler for scanevent and for datalogic eventing we need a delegate
+        AddHandler _Scanner.ScanEvent, AddressOf Delegated_Scan_Event
 
     End Sub
 
@@ -293,6 +300,9 @@ Public Class uc_ScanTest
             End If
         Catch ex As Exception
             ListBox1.Items.Add(String.Format(translate.GetString("Err_Allg"), ex.Message))
+            If scDevice.bWithEvents Then
+                cmdReceive.Text = "Connect"
+            End If
         End Try
         sbStatus.Text = Format(Now, "") & translate.GetString("uc_ScanTest5")
         ic.Enabled = False
