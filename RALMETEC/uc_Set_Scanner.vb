@@ -77,7 +77,9 @@ Public Class uc_Set_Scanner
         End With
 
         If profile.sScanner IsNot Nothing Then
+            Dim bAlreadySelected As Boolean = cboScanner.SelectedValue IsNot Nothing AndAlso cboScanner.SelectedValue.ToString = profile.sScanner
             cboScanner.SelectedValue = profile.sScanner
+            If bAlreadySelected Then cboScanner_SelectedValueChanged(cboScanner, EventArgs.Empty)
             'at the moment not used we can have com port or comPort like COM-Device
             If (scDevice.sNeedPort = "letter") Or (scDevice.sNeedPort = "true") Then
             Else
