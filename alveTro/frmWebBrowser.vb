@@ -229,7 +229,7 @@ Public Class frmWebBrowser
             End If
 
             ' A suffix _Url2 was already sent above, so only the wait remains here.
-            If _Url2 <> String.Empty Then
+            If _Url2 <> String.Empty AndAlso (_Url <> String.Empty OrElse _Url2.ToLower.IndexOf("http") <> -1) Then
                 If _Url2.ToLower.IndexOf("http") <> -1 Then
                     .Navigate(_Url2)
                 End If
