@@ -351,7 +351,7 @@ Public Class CE
                                         funktion = "Close FILE"
                                         sr.Close()
                                     Catch ex2 As Exception
-                                        logger.ErrorFormat("{0}:{1}: {2}", Me.GetType(), System.Reflection.MethodBase.GetCurrentMethod(), "***ERROR***" & funktion & ":" & ex.Message)
+                                        logger.ErrorFormat("{0}:{1}: {2}", Me.GetType(), System.Reflection.MethodBase.GetCurrentMethod(), "***ERROR***" & funktion & ":" & ex2.Message)
                                     End Try
                                     Return False
                                 End Try
@@ -361,8 +361,9 @@ Public Class CE
                 End If
             Next
         Catch ex As Exception
-            ' An error outside the file read returns the current result, which is still True if an
-            ' earlier file was read completely.
+            ' An error outside the file read returns False, even if an earlier file was read
+            ' completely.
+            result = False
             logger.ErrorFormat("{0}:{1}: {2}", Me.GetType(), System.Reflection.MethodBase.GetCurrentMethod(), "***ERROR***" & funktion & ":" & ex.Message)
             Thread.Sleep(500)
             myRapi.Disconnect()
@@ -400,6 +401,7 @@ Public Class CE
             End If
 
             dt = CDate(d)
+            sValue = d & sValue.Substring(19)
             ' Character 19 is taken as the separator and dropped. A line of exactly 19 characters
             ' makes Substring(20) throw, so it falls into the catch and gets the default stamp.
             result = d & ";" & sValue.Substring(20)
@@ -410,7 +412,7 @@ Public Class CE
         End Try
 
         ' A line with no ";" is treated as space-separated, and this result replaces the one
-        ' above. This branch builds from sValue, so a "/" stamp keeps its original order here.
+        ' above. This branch builds from sValue, which holds the reordered stamp once it parsed.
         If sValue.IndexOf(";") = -1 AndAlso sValue.Length > 20 Then
             sValue = sValue.Substring(0, 19) & ";" & sValue.Substring(20)
             result = ""
@@ -572,8 +574,8 @@ Public Class CE
                 While myEnum.MoveNext()
                     Dim info As FileInformation = CType(myEnum.Current, FileInformation)
                     Try
-                        ' Only entries whose attributes equal exactly Directory are skipped.
-                        If info.FileAttributes <> FileAttributes.Directory Then
+                        ' Entries that have the Directory attribute are skipped.
+                        If (info.FileAttributes And FileAttributes.Directory) <> FileAttributes.Directory Then
                             If Not Directory.Exists(pcpath) Then Directory.CreateDirectory(pcpath)
                             If (info.FileAttributes <> FileAttributes.Directory) Then
                                 myRapi.CopyFileFromDevice(pcpath & info.FileName, cePath & info.FileName, True)
@@ -646,8 +648,8 @@ Public Class CE
 
                     Dim wasRO As Boolean = False
 
-                    ' A read-only source is made writable for the copy and set back to ReadOnly
-                    ' alone afterwards.
+                    ' A read-only source is made writable for the copy and set back to its
+                    ' original attributes afterwards.
                     If ((System.IO.File.GetAttributes(sFile) And System.IO.FileAttributes.ReadOnly) = _
                              System.IO.FileAttributes.ReadOnly) Then
                         wasRO = True
@@ -655,15 +657,17 @@ Public Class CE
                     End If
 
 
-                    If bIsFile Then
-                        myRapi.CopyFileToDevice(sFile, cePath & Path.GetFileName(sFile), True)
-                    Else
-                        myRapi.CopyFileToDevice(sFile, cePath, True)
-                    End If
-
-                    If wasRO = True Then
-                        System.IO.File.SetAttributes(sFile, IO.FileAttributes.ReadOnly)
-                    End If
+                    Try
+                        If bIsFile Then
+                            myRapi.CopyFileToDevice(sFile, cePath & Path.GetFileName(sFile), True)
+                        Else
+                            myRapi.CopyFileToDevice(sFile, cePath, True)
+                        End If
+                    Finally
+                        If wasRO = True Then
+                            System.IO.File.SetAttributes(sFile, CType(attr, IO.FileAttributes))
+                        End If
+                    End Try
 
                     If bDelete Then
                         ' The PC source is deleted only after its copy succeeded.

@@ -45,17 +45,19 @@ Public Class ScannerTests
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
         Try
             Dim bookings As String = WriteDeviceFile(Path.Combine("My Documents", "pdaControl", "bookings.csv"),
-                "Zeit;Artikel;Menge", "31.12.2023 10:15:00;4006381333931;5", "01.02.2024 08:00:30;A100;1", "02/03/2024 14:45:10;B200;2")
+                "Zeit;Artikel;Menge", "31.12.2023 10:15:00;4006381333931;5", "01.02.2024 08:00:30;A100;1", "02/03/2024 14:45:10;B200;2", "02/04/2024 09:00:00 C300 4")
             Dim sc As IScanner = LoadDriver("CE")
             sc.Init("-1", 0)
             Assert.True(sc.OpenConn())
             Assert.True(sc.ReadAll())
             Dim rows = sc.pInhaltAll.Rows
-            Assert.Equal(3, rows.Count)
+            Assert.Equal(4, rows.Count)
             Assert.Equal(New DateTime(2023, 12, 31, 10, 15, 0), rows(0)("scan.timestamp"))
             Assert.Equal("4006381333931", rows(0)("scan.field1"))
             Assert.Equal("5", rows(0)("scan.field2"))
             Assert.Equal(New DateTime(2024, 2, 3, 14, 45, 10), rows(2)("scan.timestamp"))
+            Assert.Equal(New DateTime(2024, 2, 4, 9, 0, 0), rows(3)("scan.timestamp"))
+            Assert.Equal("C300", rows(3)("scan.field1"))
             Assert.True(sc.ClearData())
             Assert.False(File.Exists(bookings))
         Finally
