@@ -104,7 +104,7 @@ Partial Public Class Allg
 	Private Shared Function load_ProfileCondition(ByVal sCondition As String, ByRef profilCondition As profile_structure) As Boolean
 		If sCondition = "=" Then Return False
 		Dim s() As String = sCondition.Split("=")
-		If s(1) = "" Then Return False
+		If s.Length < 2 OrElse s(1) = "" Then Return False
 		Return readConfigProfile(s(1), False, profilCondition)
 	End Function
 
@@ -266,7 +266,7 @@ Partial Public Class Allg
 		Dim sLine As String
 		Dim iCountCols As Integer = -1
 		Dim iCountRows As Integer = -1
-		Dim objReader As System.IO.StreamReader
+		Dim objReader As System.IO.StreamReader = Nothing
 		Try
 			objReader = New System.IO.StreamReader(sFile, System.Text.Encoding.Default)
 			sLine = objReader.ReadLine
@@ -294,8 +294,8 @@ Partial Public Class Allg
 						' (2, row).
 						ReDim Preserve s2DArray(iCountCols - 1, iCountRows)
 						' Exactly iCountCols values are copied per row. Extra fields are dropped,
-						' and a shorter line throws, which shows the message and returns the rows
-						' read so far.
+						' and a shorter line throws, which shows the message, closes the file and
+						' returns the rows read so far.
 						For i As Integer = 0 To iCountCols - 1
 							s2DArray(i, iCountRows) = sRow(i)
 						Next
@@ -305,6 +305,8 @@ Partial Public Class Allg
 			End If
 		Catch ex As Exception
 			Message_Box(translate.GetString("RALMETECFunctions7"), MsgBoxStyle.Critical, "Meldung")
+		Finally
+			If objReader IsNot Nothing Then objReader.Close()
 		End Try
 		Return s2DArray
 	End Function

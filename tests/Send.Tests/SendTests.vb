@@ -130,6 +130,13 @@ Public Class SendTests
         Assert.Equal({"code" & vbTab & "menge", "4712" & vbTab & "1", "4711" & vbTab & "3"}, printed.Skip(Array.IndexOf(printed, "[Scans]") + 1))
     End Sub
 
+    ''' <summary>A field line of an older profile, without condition entries, loads: the compatibility step pads it.</summary>
+    <Fact>
+    Public Sub OlderProfileWithoutConditionEntriesLoads()
+        File.WriteAllLines(tmp & "Alt.ini", {"[SCANNER]", "MODEL=FILE", "[receiving_fields]", "1=[import.1]|code"})
+        Assert.Equal(1, Load("Alt").FieldCount)
+    End Sub
+
     ''' <summary>Rows whose code matches a condition go to that profile; its failure (FTP server down) stays the
     ''' result although the remaining rows are sent, and every row of the list then shows the error.</summary>
     <Fact>
