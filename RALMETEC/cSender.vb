@@ -800,8 +800,7 @@ Public Class cSender
         LL.Variables.Add("system.pathapplication", ralmetec.sPathProg)
         LL.Variables.Add("system.pathapplication_data", ralmetec.sPathApp)
         LL.Variables.Add("system.date_yyyymmdd", Format(Now, "yyyyMMdd"))
-        ' hh is the 12-hour clock with no AM/PM marker; for example, 14:30:05 gives "..._023005".
-        LL.Variables.Add("system.date_yyyymmdd_hhmmss", Format(Now, "yyyyMMdd_hhmmss"))
+        LL.Variables.Add("system.date_yyyymmdd_hhmmss", Format(Now, "yyyyMMdd_HHmmss"))
         LL.Variables.Add("system.date_yyyy", Format(Now, "yyyy"))
         LL.Variables.Add("system.date_mm", Format(Now, "MM"))
         LL.Variables.Add("system.date_mmmm", Format(Now, "MMMM"))
