@@ -103,6 +103,12 @@ Public Class uc_DS_DB
                 rbSPall.Checked = .dbStoredProcSingleMode
                 rbSProw.Checked = Not (.dbStoredProcSingleMode)
                 cboDB.Text = .dbType
+                ' A stored type other than the first runs the type handler again, which resets the
+                ' mode buttons; where the type lets the user choose, the stored mode is set again.
+                If Not (conParam.NeedsServerAdress Xor conParam.NeedsFilePath) Then
+                    rbServer.Checked = .dbServerMode
+                    rbFile.Checked = Not (.dbServerMode)
+                End If
                 cboAuth.Text = .dbAuth
                 txtUser.Text = .dbUser
                 txtFile.Text = .dbFile
@@ -360,7 +366,8 @@ Public Class uc_DS_DB
     Private Sub cmdDsPath_Click(sender As Object, e As EventArgs) Handles cmdDsPath.Click
 
         With OpenFileDialog1
-            .InitialDirectory = System.IO.Path.GetDirectoryName(replace_Variable(ralmetec.act_dtScans, txtFile.Text, -1))
+            Dim sResolved As String = replace_Variable(ralmetec.act_dtScans, txtFile.Text, -1)
+            If Not String.IsNullOrWhiteSpace(sResolved) Then .InitialDirectory = System.IO.Path.GetDirectoryName(sResolved)
             .CheckFileExists = True
             .FileName = ""
             .Filter = ""
