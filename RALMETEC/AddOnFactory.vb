@@ -28,16 +28,16 @@ Public Class AddOnFactory
         Dim assembly As Assembly = System.Reflection.Assembly.LoadFile(path)
         Dim types As Type() = assembly.GetExportedTypes()
 
-        For Each type__1 As Type In types
+        For Each exportedType As Type In types
             ' Suche alle Schnittstellen der Klasse
-            Dim interfaces As Type() = type__1.GetInterfaces()
+            Dim interfaces As Type() = exportedType.GetInterfaces()
             ' Matched by name, but abstract types and instances that are not this IAddOn are
             ' skipped. The first matching type wins.
-            For Each otType As Type In interfaces
+            For Each interfaceType As Type In interfaces
                 ' Suche die Schnittstelle für Addon ....
-                If otType.Name = "IAddOn" AndAlso Not type__1.IsAbstract Then
+                If interfaceType.Name = "IAddOn" AndAlso Not exportedType.IsAbstract Then
                     ' Klasse von IAddOn ableiten und instanzieren ..
-                    a = TryCast(assembly.CreateInstance(type__1.FullName), IAddOn)
+                    a = TryCast(assembly.CreateInstance(exportedType.FullName), IAddOn)
                     Exit For
                 End If
             Next
