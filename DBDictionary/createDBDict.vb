@@ -56,15 +56,15 @@ Public Class DataContainer
             Throw New ArgumentException("Das Elementen-Array ist Nothing.")
         End If
         If elements.Count + element.Length <= count Then
-            Dim containsNull As Boolean = False
+            Dim containsValue As Boolean = False
             Dim i As Integer
             For i = 0 To element.Length - 1
                 If Not element(i) Is Nothing Then
-                    containsNull = True
+                    containsValue = True
                     If Not element(i).GetType().Equals(typ) Then Exit For
                 End If
             Next
-            If (containsNull AndAlso i = element.Length) Or Not containsNull Then
+            If (containsValue AndAlso i = element.Length) Or Not containsValue Then
                 elements.AddRange(element)
             Else
                 Throw New InvalidOperationException("Der Typ der Elemente entspricht nicht dem festgelegten Typ.")
