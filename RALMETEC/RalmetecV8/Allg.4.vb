@@ -158,7 +158,6 @@ Partial Public Class Allg
             INIWrite(sProfilePathName, "export_web", "reqfree_body", .webReqFreeBody)
             INIWrite(sProfilePathName, "export_web", "reqfree_footer", .webReqFreeFooter)
             INIWrite(sProfilePathName, "export_web", "reqfree_url", .webReqFreeUrl)
-            INIWrite(sProfilePathName, "export_web", "addon_enabled", CStr(.WebAddOnEnabled))
             INIWrite(sProfilePathName, "export_web", "addon_dll", .webAddOnDll)
             INIWrite(sProfilePathName, "export_web", "addon_main", .webAddOnMain.Replace(vbNewLine, "[13]"))
             INIWrite(sProfilePathName, "export_web", "addon_items", .webAddOnItems.Replace(vbNewLine, "[13]"))
