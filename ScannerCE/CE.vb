@@ -577,14 +577,12 @@ Public Class CE
                         ' Entries that have the Directory attribute are skipped.
                         If (info.FileAttributes And FileAttributes.Directory) <> FileAttributes.Directory Then
                             If Not Directory.Exists(pcpath) Then Directory.CreateDirectory(pcpath)
-                            If (info.FileAttributes <> FileAttributes.Directory) Then
-                                myRapi.CopyFileFromDevice(pcpath & info.FileName, cePath & info.FileName, True)
-                                ' A device file is deleted only after its copy returned. A failure
-                                ' stops the loop; files handled before it stay copied and, if
-                                ' requested, deleted.
-                                If (bDelete) Then
-                                    myRapi.DeleteDeviceFile(cePath & info.FileName)
-                                End If
+                            myRapi.CopyFileFromDevice(pcpath & info.FileName, cePath & info.FileName, True)
+                            ' A device file is deleted only after its copy returned. A failure
+                            ' stops the loop; files handled before it stay copied and, if
+                            ' requested, deleted.
+                            If (bDelete) Then
+                                myRapi.DeleteDeviceFile(cePath & info.FileName)
                             End If
                         End If
                     Catch ex As Exception
