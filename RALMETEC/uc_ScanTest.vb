@@ -85,9 +85,6 @@ Public Class uc_ScanTest
 
         cboScanner.SelectedValue = scDevice.sScannerModel
         get_Param(scDevice.sPortParameter)
-        ' The passed-in scanner is closed before setScanner replaces _Scanner with a fresh
-        ' instance for the stored model.
-        _Scanner.close_scanner(scDevice.bWithEvents)
 
         setScanner()
 
@@ -217,6 +214,8 @@ Public Class uc_ScanTest
     End Sub
 
     Private Sub setScanner()
+        ' The scanner in use (at first the one passed in) is closed and unhooked before _Scanner
+        ' is replaced with a fresh instance for the chosen model.
         If _Scanner IsNot Nothing Then
             RemoveHandler _Scanner.ScanEvent, AddressOf Delegated_Scan_Event
             _Scanner.close_scanner(scDevice.bWithEvents)
