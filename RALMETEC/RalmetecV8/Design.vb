@@ -32,8 +32,8 @@ Public Class Design
     Dim item As ListViewItem = Nothing
     Dim col() As Boolean
     If blnReset Then lv.Clear()
-    ReDim col(If(dt Is Nothing, 0, dt.Columns.Count) - 1)
     Dim iColCount As Integer = If(dt Is Nothing, 0, dt.Columns.Count) - 1
+    ReDim col(iColCount)
     ' With a status column, the last column holds the image index per row and is not shown. CInt
     ' throws if that value is not numeric.
     If withStatusCol Then
