@@ -289,12 +289,14 @@ Public Class frmFieldProperties
 	''' <summary>
 	''' Builds the 31 fields that init_Controls reads back by index, joined by "|" with no trailing
 	''' separator. Any change to the order or count here must be matched there.
+	''' A "|" typed in the header or a message is stored masked as "%", so it cannot shift the
+	''' later fields.
 	''' </summary>
 	Private Sub writeChanges()
 		mFieldProperties = ""
 
 		mFieldProperties += Me.txtDeVariable.Text + "|"
-		mFieldProperties += Me.txtDeHeader.Text + "|"
+		mFieldProperties += RalmetecV8.Allg.maskPipe(Me.txtDeHeader.Text) + "|"
 
 		Dim strOption As String = "0"
 
@@ -338,12 +340,12 @@ Public Class frmFieldProperties
 		mFieldProperties += CInt(chkDeCheck.Checked).ToString() + "|"
         mFieldProperties += RalmetecV8.Allg.maskPipe(txtDeCheck.Text) + "|"
 		mFieldProperties += CInt(chkDeCheckOk_Message.Checked).ToString() + "|"
-		mFieldProperties += txtDeCheckOk_Message.Text + "|"
+		mFieldProperties += RalmetecV8.Allg.maskPipe(txtDeCheckOk_Message.Text) + "|"
 		mFieldProperties += CInt(chkDeCheckOk_Column.Checked).ToString() + "|"
 		mFieldProperties += txtDeCheckOk_Column.Text + "|"
 		mFieldProperties += txtDeCheckOk_Value.Text + "|"
 		mFieldProperties += CInt(chkDeCheckNotOk_Message.Checked).ToString() + "|"
-		mFieldProperties += txtDeCheckNotOk_Message.Text + "|"
+		mFieldProperties += RalmetecV8.Allg.maskPipe(txtDeCheckNotOk_Message.Text) + "|"
 		mFieldProperties += CInt(chkDeCheckNotOk_Column.Checked).ToString() + "|"
 		mFieldProperties += txtDeCheckNotOk_Column.Text + "|"
 		mFieldProperties += txtDeCheckNotOk_Value.Text + "|"

@@ -212,6 +212,19 @@ Public Class JobsTests
         Assert.Equal("7", File.ReadAllText(outFile).Trim())
     End Sub
 
+    ''' <summary>Field properties: a "|" typed into the header shifts none of the 31 stored fields.</summary>
+    <Fact>
+    Public Sub FieldPropertiesWithAPipeInTheHeaderKeepTheirPlaces()
+        Using f As New frmFieldProperties With {.FieldProperties = "code|Code|0|||0||0||0|0|=|=|=|=|=|1|1|0|[0-9]+|0||0|||0||0|||0"}
+            Invoke(f, "init_Controls")
+            Box(f, "txtDeHeader").Text = "Menge|Stk"
+            Invoke(f, "writeChanges")
+            Dim fields As String() = f.FieldProperties.Split("|"c)
+            Assert.Equal(31, fields.Length)
+            Assert.Equal("Menge%Stk", fields(FeldProperty.Header))
+        End Using
+    End Sub
+
     ''' <summary>Manual entry settings: a field without a property string shifts no later column.</summary>
     <Fact>
     Public Sub ManualEntryFieldGridKeepsColumnsWithTheirFieldsAfterAnEmptyOne()
