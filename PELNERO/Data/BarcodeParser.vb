@@ -64,7 +64,8 @@ Public Class BarcodeParser
                     ' 0001-01-01 13:05:00.
                     tstamp = If(tscanner.HasValue, New DateTime(tscanner.Value.Ticks), CType(Nothing, DateTime?))
                 Else
-                    tstamp = If(tscanner.HasValue, tstamp.Value.Add(tscanner.Value), tstamp)
+                    ' The date token carries a time of day too; the time token replaces it.
+                    tstamp = If(tscanner.HasValue, tstamp.Value.Date.Add(tscanner.Value), tstamp)
                 End If
                 offset += 1
             End If

@@ -125,6 +125,14 @@ Public Class ScannerTests
         Assert.Equal(New DateTime(1, 1, 1, 12, 30, 0), parser.Parse().Rows(0)("scan.timestamp"))
     End Sub
 
+    ' With date and time both on, the time token gives the time of day; it used to be added to the date's own.
+    <Fact>
+    Public Sub PELNERO_TimeTokenSetsTheTimeOfTheDate()
+        Dim f As String = WriteDeviceFile("stamps.txt", "2024-05-06 23:00:00;08:15:00;4711")
+        Dim parser As New Global.PELNERO.Data.BarcodeParser(False, True, "24h", True, "", ";"c, New Global.PELNERO.Utilities.LineReader(f))
+        Assert.Equal(New DateTime(2024, 5, 6, 8, 15, 0), parser.Parse().Rows(0)("scan.timestamp"))
+    End Sub
+
     ' A time of no known format used to throw (IIf evaluated ts.Value); the scan now comes without a time.
     <Fact>
     Public Sub Parsers_ATimeThatDoesNotParseLeavesTheScanWithoutTime()
