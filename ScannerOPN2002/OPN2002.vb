@@ -58,15 +58,20 @@ Public Class OPN2002
     ''' <summary>
     ''' Polling is switched off while packets are read so the callback cannot run again mid-read.
     ''' Device memory is cleared only after PollingEvent has seen the filled table, and only when
-    ''' ReadAll returned True.
+    ''' ReadAll returned True. A failed read leaves the data on the device for the next poll, and
+    ''' polling is switched on again in any case; no exception goes back into the native callback.
     ''' </summary>
     Private Sub pollingDelegateCaller()
         Opticon.csp2.DisablePolling()
-        If (Me.DataAvailable() AndAlso Me.ReadAll()) Then
-            Me.delegates.PollingEvent()
-            Me.ClearData()
-        End If
-        Opticon.csp2.EnablePolling()
+        Try
+            If (Me.DataAvailable() AndAlso Me.ReadAll()) Then
+                Me.delegates.PollingEvent()
+                Me.ClearData()
+            End If
+        Catch
+        Finally
+            Opticon.csp2.EnablePolling()
+        End Try
     End Sub
     ''' <summary>
     ''' Each char becomes two bytes in BitConverter order, low byte first on a little-endian

@@ -98,6 +98,11 @@ Public Class ScannerTests
         Assert.True(sc.Polling(True))
         Thread.Sleep(700)
         Assert.False(rec.Done.IsSet)
+        ' A packet that fails to read is left on the scanner, and polling goes on.
+        File.AppendAllText(file3, "barcode=garbled" & vbLf)
+        Thread.Sleep(700)
+        Assert.False(rec.Done.IsSet)
+        File.WriteAllLines(file3, {"deviceid=T1"})
         File.AppendAllText(file3, "barcode=2024-05-02 08:00:00;Code 39;NEW1" & vbLf)
         Assert.True(rec.Done.Wait(5000))
         Assert.Equal({"NEW1"}, rec.Received)
