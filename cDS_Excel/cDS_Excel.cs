@@ -83,7 +83,9 @@ namespace cDS_Excel
                 // ArgumentException instead of being stored.
                 if (System.IO.Directory.Exists(value))
                 {
-                    sPfad = value;
+                    // Path and file name are joined directly, so the path gets its closing
+                    // separator here, as the text file sink does.
+                    sPfad = value.EndsWith("\\") ? value : value + "\\";
                 }
                 else
                 {
@@ -205,8 +207,16 @@ namespace cDS_Excel
                 }
 
                 // Each row is sent as its own statement; if one fails, earlier rows stay in the
-                // file and the connection remains open.
-                insertCommand.ExecuteNonQuery();
+                // file and the connection is closed before the error goes on, as in OpenConnection.
+                try
+                {
+                    insertCommand.ExecuteNonQuery();
+                }
+                catch (Exception)
+                {
+                    connection.Close();
+                    throw;
+                }
             }
 
             connection.Close();
