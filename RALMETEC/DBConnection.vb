@@ -170,6 +170,12 @@ Public Class DBConnection
             Return DbType.DateTime
         ElseIf typ Is GetType(DateTime) Then
             Return DbType.DateTime
+        ElseIf typ Is GetType(Decimal) Then
+            Return DbType.Decimal
+        ElseIf typ Is GetType(Double) Then
+            Return DbType.Double
+        ElseIf typ Is GetType(Boolean) Then
+            Return DbType.Boolean
         End If
 
     End Function
@@ -445,8 +451,13 @@ Public Class DBConnection
                         For o As Integer = sDatensatz.Columns.Count - 1 To 0 Step -1
                             If Not IsDBNull(sDatensatz.Rows.Item(i).Item(o)) Then
                                 Dim sWert As String = CStr(sDatensatz.Rows.Item(i).Item(o))
-                                If connectionParams.SQLDelmiter = "'" Then
-                                    sWert = Replace(sWert, "'", "''")
+                                'a value written without delimiters is a number or flag, written with a decimal point
+                                If getSQLDelimiter(sDatensatz.Columns(o).DataType, connectionParams) = "" Then
+                                    sWert = Convert.ToString(sDatensatz.Rows.Item(i).Item(o), Globalization.CultureInfo.InvariantCulture)
+                                End If
+                                'the delimiter inside a value is doubled, so it cannot end the literal
+                                If connectionParams.SQLDelmiter <> "" Then
+                                    sWert = Replace(sWert, connectionParams.SQLDelmiter, connectionParams.SQLDelmiter & connectionParams.SQLDelmiter)
                                 End If
                                 stmt.Replace("?" & o, sWert)
                             Else

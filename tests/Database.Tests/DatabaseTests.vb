@@ -29,7 +29,7 @@ Public Class PgServer
         Pg("initdb", $"-D {dir}/data -U ralmetec -A scram-sha-256 --pwfile={dir}/pw -E UTF8")
         Pg("pg_ctl", $"-D {dir}/data -l {dir}/log -w -o ""-p {Port} -k {dir} -c listen_addresses=127.0.0.1"" start")
         Query("CREATE DATABASE ralmetec", "postgres")
-        Query("CREATE TABLE scans (code varchar(20), stamp timestamp, note varchar(40));" &
+        Query("CREATE TABLE scans (code varchar(20), stamp timestamp, note varchar(40), amount numeric(10,2));" &
               "CREATE TABLE articles (code varchar(20), name varchar(40)); INSERT INTO articles VALUES ('4711', 'Schraube M4');" &
               "CREATE TABLE sendlog (at timestamp);" &
               "CREATE FUNCTION mark_sent() RETURNS integer LANGUAGE sql AS $$ INSERT INTO sendlog VALUES (now()) RETURNING 1 $$")
@@ -153,6 +153,29 @@ Public Class DatabaseTests
 
         Assert.True(db.writeData("scans", dt, cp), db.getErrorMessage)
         Assert.Equal("1", pg.Query("SELECT note IS NULL FROM scans WHERE code = 'N1'").Rows(0)(0).ToString)
+    End Sub
+
+    ''' <summary>Under a German culture a decimal column is written with its decimal point, with and without parameters.</summary>
+    <Fact>
+    Public Sub WriteDataKeepsDecimalsUnderAGermanCulture()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            For Each withParameters As Boolean In {True, False}
+                Dim db As New RALMETEC.DBConnection
+                Dim cp As RALMETEC.ConParams = Connect(LoadProfile(), db)
+                cp.CanParameters = withParameters
+                Dim dt As New DataTable
+                dt.Columns.Add("code", GetType(String))
+                dt.Columns.Add("amount", GetType(Decimal))
+                dt.Rows.Add("M" & withParameters.ToString, 12.5D)
+
+                Assert.True(db.writeData("scans", dt, cp), db.getErrorMessage)
+                Assert.Equal("12.50", pg.Query($"SELECT amount::text FROM scans WHERE code = 'M{withParameters}'").Rows(0)(0).ToString)
+            Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     ''' <summary>A manually entered key is looked up: the configured field gets the article's name.</summary>
