@@ -449,20 +449,19 @@ Public Class DBConnection
 
                         'replace the highest placeholders first, so "?1" does not hit "?10"
                         For o As Integer = sDatensatz.Columns.Count - 1 To 0 Step -1
+                            Dim sDelim As String = getSQLDelimiter(sDatensatz.Columns(o).DataType, connectionParams)
                             If Not IsDBNull(sDatensatz.Rows.Item(i).Item(o)) Then
-                                Dim sWert As String = CStr(sDatensatz.Rows.Item(i).Item(o))
-                                'a value written without delimiters is a number or flag, written with a decimal point
-                                If getSQLDelimiter(sDatensatz.Columns(o).DataType, connectionParams) = "" Then
+                                Dim sWert As String
+                                If sDelim = "" Then
+                                    'a value written without delimiters is a number or flag, written with a decimal point
                                     sWert = Convert.ToString(sDatensatz.Rows.Item(i).Item(o), Globalization.CultureInfo.InvariantCulture)
-                                End If
-                                'the delimiter inside a value is doubled, so it cannot end the literal
-                                If connectionParams.SQLDelmiter <> "" Then
-                                    sWert = Replace(sWert, connectionParams.SQLDelmiter, connectionParams.SQLDelmiter & connectionParams.SQLDelmiter)
+                                Else
+                                    'the delimiter inside a value is doubled, so it cannot end the literal
+                                    sWert = Replace(CStr(sDatensatz.Rows.Item(i).Item(o)), sDelim, sDelim & sDelim)
                                 End If
                                 stmt.Replace("?" & o, sWert)
                             Else
                                 'an empty cell is NULL, without the delimiters around its placeholder
-                                Dim sDelim As String = getSQLDelimiter(sDatensatz.Columns(o).DataType, connectionParams)
                                 stmt.Replace(sDelim & "?" & o & sDelim, "NULL")
                             End If
                         Next
